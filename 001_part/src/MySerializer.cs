@@ -1252,7 +1252,7 @@ public sealed class MySerializer : ProtoBuf.Meta.TypeModel
     /// Key 0 writes a contact. Any other key writes nothing and raises no error, so an unknown key
     /// produces an empty output.
     /// </summary>
-    protected internal override void Serialize(int key, object value, ProtoBuf.ProtoWriter writer)
+    protected override void Serialize(int key, object value, ProtoBuf.ProtoWriter writer)
     {
       switch(key)
       {
@@ -1270,7 +1270,7 @@ public sealed class MySerializer : ProtoBuf.Meta.TypeModel
     /// Key 0 reads a contact, filling the instance passed in if there is one. Any other key returns
     /// null without reading anything from the stream.
     /// </summary>
-    protected internal override object Deserialize(int key, object value, ProtoBuf.ProtoReader reader)
+    protected override object Deserialize(int key, object value, ProtoBuf.ProtoReader reader)
     {
       switch(key)
       {

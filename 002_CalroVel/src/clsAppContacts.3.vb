@@ -384,6 +384,8 @@ Partial Public Class clsAppContacts
         Me.MI_SaveContactDatabase = New System.Windows.Forms.MenuItem()
         Me.MI_Import = New System.Windows.Forms.MenuItem()
         Me.MI_Export = New System.Windows.Forms.MenuItem()
+        Me.MenuWriteContactDataInXMLFile = New System.Windows.Forms.MenuItem()
+        Me.MenuReadContactDataInXMLFile = New System.Windows.Forms.MenuItem()
         Me.MenuEdit = New System.Windows.Forms.MenuItem()
         Me.MenuDeleteRecord = New System.Windows.Forms.MenuItem()
         Me.MenuSearch = New System.Windows.Forms.MenuItem()
@@ -417,6 +419,8 @@ Partial Public Class clsAppContacts
         Me.MenuDetails = New System.Windows.Forms.MenuItem()
         Me.MenuSpeakDisplayDetailMaskFields = New System.Windows.Forms.MenuItem()
         Me.MenuGenerateTones = New System.Windows.Forms.MenuItem()
+        Me.MenuDialNumber = New System.Windows.Forms.MenuItem()
+        Me.MenuSendSMS = New System.Windows.Forms.MenuItem()
         Me.MenuEmail = New System.Windows.Forms.MenuItem()
         Me.MenuTransferEmailAddress = New System.Windows.Forms.MenuItem()
         Me.MenuReturnToEmailWithoutAddress = New System.Windows.Forms.MenuItem()
@@ -499,6 +503,8 @@ Partial Public Class clsAppContacts
         Me.MenuFile.MenuItems.Add(Me.MI_SaveContactDatabase)
         Me.MenuFile.MenuItems.Add(Me.MI_Import)
         Me.MenuFile.MenuItems.Add(Me.MI_Export)
+        Me.MenuFile.MenuItems.Add(Me.MenuWriteContactDataInXMLFile)
+        Me.MenuFile.MenuItems.Add(Me.MenuReadContactDataInXMLFile)
         Me.MenuFile.Text = "&file f+B9B8 "
         '
         'MenuNewContact
@@ -524,6 +530,14 @@ Partial Public Class clsAppContacts
         'MI_Export
         '
         Me.MI_Export.Text = "&Export ..."
+        '
+        'MenuWriteContactDataInXMLFile
+        '
+        Me.MenuWriteContactDataInXMLFile.Text = "write contacts in file ..."
+        '
+        'MenuReadContactDataInXMLFile
+        '
+        Me.MenuReadContactDataInXMLFile.Text = "read contacts from file ..."
         '
         'MenuEdit
         '
@@ -672,6 +686,8 @@ Partial Public Class clsAppContacts
         Me.MenuExtras.MenuItems.Add(Me.MenuDetails)
         Me.MenuExtras.MenuItems.Add(Me.MenuSpeakDisplayDetailMaskFields)
         Me.MenuExtras.MenuItems.Add(Me.MenuGenerateTones)
+        Me.MenuExtras.MenuItems.Add(Me.MenuDialNumber)
+        Me.MenuExtras.MenuItems.Add(Me.MenuSendSMS)
         Me.MenuExtras.MenuItems.Add(Me.MenuEmail)
         Me.MenuExtras.Text = "&tools r+B9B8"
         '
@@ -686,6 +702,14 @@ Partial Public Class clsAppContacts
         'MenuGenerateTones
         '
         Me.MenuGenerateTones.Text = "genera&te dial tones )+B9B8"
+        '
+        'MenuDialNumber
+        '
+        Me.MenuDialNumber.Text = "dial number"
+        '
+        'MenuSendSMS
+        '
+        Me.MenuSendSMS.Text = "send SMS"
         '
         'MenuEmail
         '

@@ -30,7 +30,7 @@ Partial Public Class clsAppContacts
         ActivatedFromExtern = False
         ' Deletion only happens in frmAskDelete_done, after the user answers. Yes is the default
         ' button.
-        MsgBox.Show(Strings.MsgBoxAskDeleteMsg, MsgBox.enButtons.vbYesNo, MsgBox.enDefaultBt.vbDefaultButton1, AddressOf frmAskDelete_done)
+        MsgBox.Show(Strings.MsgBoxAskDeleteMsg, MsgBox.enButtons.YesNo, MsgBox.enDefaultBt.vbDefaultButton1, AddressOf frmAskDelete_done)
  
     End Sub
 

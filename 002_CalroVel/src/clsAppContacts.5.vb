@@ -88,20 +88,20 @@ Partial Public Class clsAppContacts
         Select Case SResult
             Case SearchResult.SearchNotFound
                 Msg = Strings.txt_SearchNotFound
-                Buttons = MsgBox.enButtons.OK
-                DefaultBt = MsgBox.enDefaultBt.Bt2
+                Buttons = MsgBox.enButtons.OK_Only
+                DefaultBt = MsgBox.enDefaultBt.Button2
             Case SearchResult.SearchNoData
                 Msg = Strings.txt_NoData
-                Buttons = MsgBox.enButtons.OK
-                DefaultBt = MsgBox.enDefaultBt.Bt2
+                Buttons = MsgBox.enButtons.OK_Only
+                DefaultBt = MsgBox.enDefaultBt.Button2
             Case SearchResult.SearchAtBottom
                 Msg = Strings.txt_SearchNotFoundUntilEnd
                 Buttons = MsgBox.enButtons.YesNo
-                DefaultBt = MsgBox.enDefaultBt.Bt1
+                DefaultBt = MsgBox.enDefaultBt.vbDefaultButton1
             Case SearchResult.SearchAtTop
                 Msg = Strings.txt_SearchNotFoundUntilTop
                 Buttons = MsgBox.enButtons.YesNo
-                DefaultBt = MsgBox.enDefaultBt.Bt1
+                DefaultBt = MsgBox.enDefaultBt.vbDefaultButton1
         End Select
         ' Every "$" in the message becomes the search text plus a space.
         ReplaceDollar(Msg, txtSearch.Text & " ")
@@ -412,7 +412,7 @@ Partial Public Class clsAppContacts
                 EMailContactDataModus = True
                 MsgBox.Show(Strings.MsgBoxAskRemoveToEmailWithoutAddressMsg,
                             MsgBox.enButtons.YesNo,
-                            MsgBox.enDefaultBt.Bt1,
+                            MsgBox.enDefaultBt.vbDefaultButton1,
                             AddressOf OnAskRemoveToEmailWithoutAddress_done)
 
             ElseIf EmailAdresses.Count = 1 Then

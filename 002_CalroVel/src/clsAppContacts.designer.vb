@@ -20,4 +20,8 @@ Partial Public Class clsAppContacts
     Friend WithEvents LabelSortkeys As System.Windows.Forms.Label
     Friend WithEvents LabelSearchkeys As System.Windows.Forms.Label
     Friend WithEvents LabelSearch As System.Windows.Forms.Label
+    Friend WithEvents MenuDialNumber As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuSendSMS As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuWriteContactDataInXMLFile As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuReadContactDataInXMLFile As System.Windows.Forms.MenuItem
 End Class

@@ -246,7 +246,7 @@ Public Class frmEditContact
                             If (TextBoxDescriptionPara.Ori = "FirstName") Then
                                 m_strFirstNameOld = S
                             End If
-                            If (TextBoxDescriptionPara.Ori = "Company") Then
+                            If (TextBoxDescriptionPara.Ori = "CompanyName") Then
                                 m_strCompanyOld = S
                             End If
                             If (TextBoxDescriptionPara.Ori = "FileAs") Then
@@ -291,7 +291,7 @@ Public Class frmEditContact
                                 m_boLastNameOrFirstNameOrCompanyChanged = True
                             End If
                         End If
-                        If (TextBoxDescriptionPara.Ori = "Company") Then
+                        If (TextBoxDescriptionPara.Ori = "CompanyName") Then
                             If (m_strCompanyOld <> S) Then
                                 m_boLastNameOrFirstNameOrCompanyChanged = True
                             End If

@@ -64,7 +64,7 @@ Public Class frmGotoContact
             If blnGotoOk = False Then
                 ' The count is appended, e.g. "...between 1 and 42".
                 Dim strMessage As String = objfrmGotoContact_Strings.MsgBox_InsertValidNumber & " " & m_intSortedContactCount.ToString
-                StandardDialogs.MsgBox.Show(strMessage, StandardDialogs.MsgBox.enButtons.OK, , AddressOf MBInvalidInput_done)
+                StandardDialogs.MsgBox.Show(strMessage, StandardDialogs.MsgBox.enButtons.OK_Only, , AddressOf MBInvalidInput_done)
                 Exit Sub
             End If
             Dim intGoto As Integer
@@ -82,7 +82,7 @@ Public Class frmGotoContact
             End If
             If blnGotoOk = False Then
                 Dim strMessage As String = objfrmGotoContact_Strings.MsgBox_InsertValidNumber & " " & m_intSortedContactCount.ToString
-                StandardDialogs.MsgBox.Show(strMessage, StandardDialogs.MsgBox.enButtons.OK, , AddressOf MBInvalidInput_done)
+                StandardDialogs.MsgBox.Show(strMessage, StandardDialogs.MsgBox.enButtons.OK_Only, , AddressOf MBInvalidInput_done)
                 Exit Sub
             End If
             RaiseEvent Done(DialogResult.OK, intGoto - C_POSITION_STARTINGPOINT)

@@ -215,7 +215,7 @@ Public Class frmSaveContactDatabaseAs
 
             If (Not ExistFolder(TB_Path.Text)) Then
                 StandardDialogs.MsgBox.Show(objSaveContactDatabaseAs_Strings.Msg_FolderExistNot, _
-                                           StandardDialogs.MsgBox.enButtons.OK, _
+                                           StandardDialogs.MsgBox.enButtons.OK_Only, _
                                            StandardDialogs.MsgBox.enDefaultBt.Button2, _
                                            New StandardDialogs.MsgBox.MsgBoxDone(AddressOf InfoFolderExistNot_done))
                 Return False
@@ -223,7 +223,7 @@ Public Class frmSaveContactDatabaseAs
 
             If (TB_Name.Text.Length = 0) Then
                 StandardDialogs.MsgBox.Show(objSaveContactDatabaseAs_Strings.Msg_FileNameMissing, _
-                                           StandardDialogs.MsgBox.enButtons.OK, _
+                                           StandardDialogs.MsgBox.enButtons.OK_Only, _
                                            StandardDialogs.MsgBox.enDefaultBt.Button2, _
                                            New StandardDialogs.MsgBox.MsgBoxDone(AddressOf InfoFileNameMissing_done))
                 Return False
@@ -281,7 +281,7 @@ Public Class frmSaveContactDatabaseAs
                 ' In open mode a missing file is rejected. In save mode a missing file passes.
                 If Not m_boWriteFile Then
                     StandardDialogs.MsgBox.Show(objSaveContactDatabaseAs_Strings.Msg_FileExistNot, _
-                                               StandardDialogs.MsgBox.enButtons.OK, _
+                                               StandardDialogs.MsgBox.enButtons.OK_Only, _
                                                StandardDialogs.MsgBox.enDefaultBt.Button2, _
                                                New StandardDialogs.MsgBox.MsgBoxDone(AddressOf InfoFileExistNot_done))
                     Return False
@@ -298,9 +298,9 @@ Public Class frmSaveContactDatabaseAs
 
     Private Sub OverwriteExistingFile_done(ByVal result As Windows.Forms.DialogResult)
 
-        ' Only DialogResult.OK goes on to report the stored path. Any other answer sends focus
+        ' Only DialogResult.Yes goes on to report the stored path. Any other answer sends focus
         ' back to the name.
-        If result = Windows.Forms.DialogResult.OK Then
+        If result = Windows.Forms.DialogResult.Yes Then
             ReadOrWriteContactData(m_strFilePathAndName)
         Else
             TB_Name.Focus()
@@ -488,7 +488,7 @@ Public Class frmSaveContactDatabaseAs
 
             Dim strName As String
 
-            If result = StandardDialogs.OpenFileDlg.enButton.OK Then
+            If result = StandardDialogs.OpenFileDlg.enButton.OK_is_pressed Then
 
                 ' The extension is dropped. CheckEntrys appends the selected type's extension
                 ' again, so a file picked while the other type is selected is reported with

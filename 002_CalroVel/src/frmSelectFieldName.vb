@@ -67,7 +67,7 @@ Public Class frmSelectFieldName
         ' An empty long name keeps the dialog open and raises no Done; the short name may be
         ' empty.
         If Me.TB_FieldNameLong.Text.Length = 0 Then
-            SM.Show(objFieldName_Strings.MsgBox_MissingLongFieldName, Pronto.StandardDialogs.MsgBox.enButtons.bt_OK, Pronto.StandardDialogs.MsgBox.enDefaultBt.bt1, AddressOf MBMissingLongFieldName_done)
+            SM.Show(objFieldName_Strings.MsgBox_MissingLongFieldName, Pronto.StandardDialogs.MsgBox.enButtons.OK_Only, Pronto.StandardDialogs.MsgBox.enDefaultBt.vbDefaultButton1, AddressOf MBMissingLongFieldName_done)
         Else
 
             If m_LongNameOrg = Me.TB_FieldNameLong.Text AndAlso _

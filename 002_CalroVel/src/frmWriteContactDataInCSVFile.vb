@@ -258,13 +258,13 @@ Public Class frmWriteContactDataInCSVFile
 		Try
 			'  look if exist sFolder
 			If ExistFolder(Me.TB_Path.Text) = False Then
-				Pronto.StandardDialogs.MsgBox.Show(Me.objWriteContactDataInCSVFile_Strings.Msg_FolderExistNot, StandardDialogs.MsgBox.enButtons.OK, StandardDialogs.MsgBox.enDefaultBt.first, AddressOf InfoFolderExistNot_done)
+				Pronto.StandardDialogs.MsgBox.Show(Me.objWriteContactDataInCSVFile_Strings.Msg_FolderExistNot, StandardDialogs.MsgBox.enButtons.OK_Only, StandardDialogs.MsgBox.enDefaultBt.vbDefaultButton1, AddressOf InfoFolderExistNot_done)
 				Return False
 			End If
 
 			'  look if FileName non blank
 			If Me.TB_Name.Text.Length = 0 Then
-				Pronto.StandardDialogs.MsgBox.Show(Me.objWriteContactDataInCSVFile_Strings.Msg_FileNameMissing, StandardDialogs.MsgBox.enButtons.OK, StandardDialogs.MsgBox.enDefaultBt.first, AddressOf InfoFileNameMissing_done)
+				Pronto.StandardDialogs.MsgBox.Show(Me.objWriteContactDataInCSVFile_Strings.Msg_FileNameMissing, StandardDialogs.MsgBox.enButtons.OK_Only, StandardDialogs.MsgBox.enDefaultBt.vbDefaultButton1, AddressOf InfoFileNameMissing_done)
 				Return False
 			End If
 
@@ -273,7 +273,7 @@ Public Class frmWriteContactDataInCSVFile
 			' Lowercasing catches ".CSV" as well, because C_FILENAME_TYP is lowercase.
 			strFileName = strFileName.ToLower
 			If strFileName.EndsWith(C_FILENAME_TYP) = True Then
-				Pronto.StandardDialogs.MsgBox.Show(Me.objWriteContactDataInCSVFile_Strings.Msg_CSVFileTypInName, StandardDialogs.MsgBox.enButtons.OK, StandardDialogs.MsgBox.enDefaultBt.first, AddressOf InfoCSVFileTypInName_done)
+				Pronto.StandardDialogs.MsgBox.Show(Me.objWriteContactDataInCSVFile_Strings.Msg_CSVFileTypInName, StandardDialogs.MsgBox.enButtons.OK_Only, StandardDialogs.MsgBox.enDefaultBt.vbDefaultButton1, AddressOf InfoCSVFileTypInName_done)
 				Return False
 			End If
 
@@ -289,7 +289,7 @@ Public Class frmWriteContactDataInCSVFile
 				strFileNameAndPath = strFileNameAndPath & Me.TB_Name.Text & C_FILENAME_TYP
 			End If
 			If ExistFile(strFileNameAndPath) = True Then
-				Pronto.StandardDialogs.MsgBox.Show(Me.objWriteContactDataInCSVFile_Strings.Msg_OverwriteExistingFile, StandardDialogs.MsgBox.enButtons.YesNo, StandardDialogs.MsgBox.enDefaultBt.first, AddressOf OverwriteExistingFile_done)
+				Pronto.StandardDialogs.MsgBox.Show(Me.objWriteContactDataInCSVFile_Strings.Msg_OverwriteExistingFile, StandardDialogs.MsgBox.enButtons.YesNo, StandardDialogs.MsgBox.enDefaultBt.vbDefaultButton1, AddressOf OverwriteExistingFile_done)
 				Return False
 			End If
 
@@ -300,8 +300,8 @@ Public Class frmWriteContactDataInCSVFile
 	End Function
 
 	Private Sub OverwriteExistingFile_done(ByVal result As System.Windows.Forms.DialogResult)
-		' Only an OK result continues the export; any other result returns focus to the file name.
-		If result = DialogResult.OK Then
+		' Only a Yes result continues the export; any other result returns focus to the file name.
+		If result = DialogResult.Yes Then
 			WriteContactData()
 		Else
 			Me.TB_Name.Focus()

@@ -276,11 +276,11 @@ Public Class frmWriteContactDataInXMLFile
     End Function
 
     ''' <summary>
-    ''' Only OK goes on, using the path BT_OK_Click stored in m_strFilePathAndName through
+    ''' Only Yes goes on, using the path BT_OK_Click stored in m_strFilePathAndName through
     ''' CheckEntrys.
     ''' </summary>
     Private Sub OverwriteExistingFile_done(ByVal result As System.Windows.Forms.DialogResult)
-        If (result = Windows.Forms.DialogResult.OK) Then
+        If (result = Windows.Forms.DialogResult.Yes) Then
             ReadOrWriteContactData(m_strFilePathAndName)
 
         Else

@@ -18,4 +18,19 @@ Module modCollectionStuff
         Return RetVar
     End Function
 
+    ''' <summary>
+    ''' Returns the text before the first Delimiter (all of S when there is none) and removes it and
+    ''' the Delimiter from S.
+    ''' </summary>
+    Public Function FirstToken(ByRef S As String, ByVal Delimiter As String) As String
+        Dim intPos As Integer = S.IndexOf(Delimiter, StringComparison.Ordinal)
+        If intPos < 0 Then
+            FirstToken = S
+            S = ""
+        Else
+            FirstToken = S.Substring(0, intPos)
+            S = S.Substring(intPos + Delimiter.Length)
+        End If
+    End Function
+
 End Module

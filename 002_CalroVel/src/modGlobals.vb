@@ -302,3 +302,26 @@ Module modGlobals
     Public aLocalisedFieldNameShort(FieldCount) As String
 
 End Module
+
+Public Enum SearchDirection
+    SearchForward
+    SearchBackwards
+End Enum
+
+Public Enum SearchResult
+    SearchOK
+    SearchNotFound
+    SearchNoData
+    SearchAtBottom
+    SearchAtTop
+End Enum
+
+Public Enum SPFieldModes
+    SPFieldNamesAndValues
+End Enum
+
+''' <summary>Whether the braille line of a field carries the field's short name.</summary>
+Public Enum BRFieldModes
+    BRFieldNamesAndValues
+    BRFieldValuesOnly
+End Enum

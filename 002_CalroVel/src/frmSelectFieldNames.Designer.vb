@@ -1,4 +1,4 @@
-Partial Class frmSelectField
+Partial Class frmSelectFieldNames
     Inherits System.Windows.Forms.Form
 
     Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
@@ -59,7 +59,7 @@ Partial Class frmSelectField
         '
         Me.MenuItem1.Text = "menu"
         '
-        'frmSelectField
+        'frmSelectFieldNames
         '
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Inherit
         Me.ClientSize = New System.Drawing.Size(638, 455)
@@ -68,7 +68,7 @@ Partial Class frmSelectField
         Me.Controls.Add(Me.ButtonCancel)
         Me.Controls.Add(Me.ButtonOk)
         Me.Menu = Me.MainMenu1
-        Me.Name = "frmSelectField"
+        Me.Name = "frmSelectFieldNames"
         Me.Text = "SelectFields"
         Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
         Me.ResumeLayout(False)

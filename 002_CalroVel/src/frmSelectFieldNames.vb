@@ -4,7 +4,7 @@ Imports Pronto
 ''' Dialog that lists contact fields by localized long name, sorted case-insensitively. Done reports
 ''' OK with the chosen field code and number, or Cancel with "" and 0.
 ''' </summary>
-Public Class frmSelectField
+Public Class frmSelectFieldNames
     Inherits System.Windows.Forms.Form
 
     Public Sub New()
@@ -79,7 +79,7 @@ Public Class frmSelectField
     ''' Square brackets are removed, so "[X]" and "X" select the same field. Calling Replace on a
     ''' Nothing argument throws.
     ''' </summary>
-    Public Sub Set_StartSelection(ByVal strStartSelectionPara As String)
+    Public Sub Start_frmSelectFieldNames(ByVal strStartSelectionPara As String)
         m_strStartSelection = strStartSelectionPara.Replace("[", "")
         m_strStartSelection = m_strStartSelection.Replace("]", "")
         Try
@@ -149,9 +149,30 @@ Public Class frmSelectField
 
     End Sub
 
+    Private WithEvents objfrmSelectFieldName As frmSelectFieldName
+
+    ''' <summary>
+    ''' The chosen field's names are edited in frmSelectFieldName; its OK makes them the user's
+    ''' labels and reports the field.
+    ''' </summary>
     Private Sub SaveAndExit()
-        ' With no valid selection this still reports OK, carrying "" and 0.
-        RaiseEvent Done(DialogResult.OK, Me.List.SelectedItemStr, Me.List.SelectedItemNbr)
+        Dim intField As Integer = Me.List.SelectedItemNbr
+        If objfrmSelectFieldName Is Nothing Then objfrmSelectFieldName = New frmSelectFieldName
+        objfrmSelectFieldName.Start_frmSelectFieldName(intField, Get_LocalisedFieldNameLong(intField), Get_LocalisedFieldNameShort(intField))
+        objfrmSelectFieldName.Show()
+        objfrmSelectFieldName.BringToFront()
+    End Sub
+
+    Private Sub SelectFieldName_Done(ByVal result As DialogResult, ByVal FieldNo As Integer, ByVal LongName As String, ByVal ShortName As String) Handles objfrmSelectFieldName.Done
+        If result = DialogResult.OK Then
+            clsXMLContactLang.Set_LocalisedOrUserFieldName(FieldNo, clsXMLContactLang.enLangStringType.EN_LANG_LONG_USER, LongName)
+            clsXMLContactLang.Set_LocalisedOrUserFieldName(FieldNo, clsXMLContactLang.enLangStringType.EN_LANG_SHORT_USER, ShortName)
+            clsXMLContactLang.Save_UserFieldNames()
+            modGlobals.Reset_LocalisedFieldName()
+            RaiseEvent Done(DialogResult.OK, FieldCode(FieldNo), FieldNo)
+        Else
+            Me.CancelDialog()
+        End If
     End Sub
 
     Private Sub CancelDialog()
@@ -162,8 +183,6 @@ Public Class frmSelectField
         Select Case Name
             Case "ButtonOk"
                 Me.SaveAndExit()
-
-                Me.Hide()
                 Return
 
             Case "ButtonCancel"
@@ -238,7 +257,7 @@ Public Class frmSelectField
 
             Next
 
-            Me.Sort(New frmSelectField.clsListItemComparer)
+            Me.Sort(New frmSelectFieldNames.clsListItemComparer)
 
         End Sub
 

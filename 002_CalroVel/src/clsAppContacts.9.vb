@@ -1,0 +1,284 @@
+Imports System.IO
+Imports Pronto.StandardDialogs
+Imports ProntoVCard
+
+Partial Public Class clsAppContacts
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>Contacts read from a file, kept while the user is asked whether they replace the database's.</summary>
+    Private m_objContactsRead As clsDataRecordsMainManager.clsContactsAll
+
+#Region "Reports"
+
+    ''' <summary>Shows the lines of a report in frmMessageBox.</summary>
+    Private Sub ShowReport(ByVal ParamArray aryLines() As String)
+        Dim objfrmMessageBox As New frmMessageBox(Strings.txt_ApplicationContacts, String.Join(" ", aryLines))
+        AddHandler objfrmMessageBox.Done, Sub()
+                                              objfrmMessageBox.Close()
+                                              Me.BringToFront()
+                                          End Sub
+        ActivatedFromExtern = False
+        objfrmMessageBox.Show()
+    End Sub
+
+    ''' <summary>The message with "$" replaced by the value.</summary>
+    Private Function Dollar(ByVal strMessage As String, ByVal Value As Object) As String
+        ReplaceDollar(strMessage, Value.ToString)
+        Return strMessage
+    End Function
+
+    Private Sub ReportWritten(ByVal boWritten As Boolean, ByVal strTarget As String, ByVal intCount As Integer, ByVal strWrittenMessage As String)
+        If boWritten Then
+            ShowReport(Dollar(Strings.MsgBoxWritten_CountContacts, intCount), Dollar(strWrittenMessage, strTarget))
+        Else
+            ShowReport(Dollar(Strings.MsgBoxFile_FileWritingFailed, strTarget))
+        End If
+    End Sub
+
+    Private Sub AutoSaveAtDataChanged()
+        If clsXMLContactUser.SettingContactUserSettingsGeneral.SaveAutoSaveBinContactsDataRecordFileAtDataChanged <> 0 Then
+            clsDataRecordsMainManager.MakeAutoSaveContactsData(False)
+        End If
+    End Sub
+
+    ''' <summary>The read contacts replace the database's or are added; the list is prepared again.</summary>
+    Private Sub TakeReadContacts(ByVal boReplace As Boolean)
+        clsDataRecordsMainManager.TakeContacts(m_objContactsRead, boReplace)
+        UpdateList_ShowAct()
+        AutoSaveAtDataChanged()
+    End Sub
+
+#End Region
+
+#Region "Save contact database as"
+
+    Private Sub DoSaveContactDatabaseDialog()
+        ActivatedFromExtern = False
+        objfrmSaveContactDatabaseAs.Start_frmSaveContactDatabaseAs(True)
+        objfrmSaveContactDatabaseAs.Show()
+        objfrmSaveContactDatabaseAs.BringToFront()
+    End Sub
+
+    Private Sub SaveContactDatabaseAs_Done(ByVal result As DialogResult, ByVal strFileNameAndPath As String, ByVal boWriteXMLFile As Boolean) Handles objfrmSaveContactDatabaseAs.Done_SaveContactDatabaseAs
+        Me.BringToFront()
+        If result <> DialogResult.OK Then Exit Sub
+        Dim lstContacts As List(Of clsDataRecordContact) = clsDataRecordsMainManager.TheContactsAll.m_aryLiContactsAll
+        Dim boWritten As Boolean
+        If IsFileTyp(strFileNameAndPath, clsContactDefines.C_FILENAME_TYP_VCF) Then
+            boWritten = WriteVCardFile(strFileNameAndPath, lstContacts)
+        Else
+            boWritten = clsDataRecordsStoreManager.DataRecords_Write_XML(strFileNameAndPath, clsDataRecordsMainManager.TheContactsAll)
+        End If
+        ReportWritten(boWritten, strFileNameAndPath, lstContacts.Count, Strings.MsgBoxFile_Written)
+    End Sub
+
+    Private Shared Function IsFileTyp(ByVal strFileNameAndPath As String, ByVal strFileTyp As String) As Boolean
+        Return strFileNameAndPath.EndsWith(strFileTyp, StringComparison.OrdinalIgnoreCase)
+    End Function
+
+#End Region
+
+#Region "XML and binary files"
+
+    Private Sub DoWriteContactDataInXMLFileDialog()
+        ActivatedFromExtern = False
+        objfrmWriteContactDataInXMLFile.Start_frmWriteContactDataInXMLFile(True)
+        objfrmWriteContactDataInXMLFile.Show()
+        objfrmWriteContactDataInXMLFile.BringToFront()
+    End Sub
+
+    Private Sub DoReadContactDataInXMLFileDialog()
+        ActivatedFromExtern = False
+        objfrmWriteContactDataInXMLFile.Start_frmWriteContactDataInXMLFile(False)
+        objfrmWriteContactDataInXMLFile.Show()
+        objfrmWriteContactDataInXMLFile.BringToFront()
+    End Sub
+
+    Private Sub WriteContactDataInXMLFile_Done(ByVal result As DialogResult, ByVal strFileNameAndPath As String, ByVal boWriteXMLFile As Boolean) Handles objfrmWriteContactDataInXMLFile.Done_WriteContactDataInXMLFile
+        Me.BringToFront()
+        If result = DialogResult.OK Then
+            m_ReadOrWriteContactDataInXMLFile_FileNameAndPath = strFileNameAndPath
+            AddCommand(If(boWriteXMLFile, "MakeWriteContactDataInFile", "MakeReadContactDataFromFile"))
+        End If
+    End Sub
+
+    Private Sub DoWriteContactDataInXMLFile()
+        Dim strFile As String = m_ReadOrWriteContactDataInXMLFile_FileNameAndPath
+        Dim datStart As Date = Now
+        Dim boWritten As Boolean
+        If IsFileTyp(strFile, clsContactDefines.C_FILENAME_TYP_BIN) Then
+            boWritten = clsDataRecordsStoreManager.DataRecords_Write_Bin(strFile, clsDataRecordsMainManager.TheContactsAll)
+        Else
+            boWritten = clsDataRecordsStoreManager.DataRecords_Write_XML(strFile, clsDataRecordsMainManager.TheContactsAll)
+        End If
+        If boWritten Then
+            ShowReport(Dollar(Strings.MsgBoxFile_Written, strFile), Dollar(Strings.MsgBoxFile_WriteDuration, (Now - datStart).TotalSeconds.ToString("0.0")))
+        Else
+            ShowReport(Dollar(Strings.MsgBoxFile_FileWritingFailed, strFile))
+        End If
+    End Sub
+
+    ''' <summary>Reads the file and asks whether its contacts replace the database's, else whether they are added.</summary>
+    Private Sub DoReadContactDataInXMLFile()
+        Dim strFile As String = m_ReadOrWriteContactDataInXMLFile_FileNameAndPath
+        Dim datStart As Date = Now
+        m_objContactsRead = New clsDataRecordsMainManager.clsContactsAll
+        If IsFileTyp(strFile, clsContactDefines.C_FILENAME_TYP_BIN) Then
+            clsDataRecordsStoreManager.DataRecords_Read_Bin(strFile, m_objContactsRead)
+        Else
+            clsDataRecordsStoreManager.DataRecords_Read_XML(strFile, m_objContactsRead)
+        End If
+        ActivatedFromExtern = False
+        MsgBox.Show(String.Join(" ", Dollar(Strings.MsgBoxFile_Read, strFile), Dollar(Strings.MsgBoxRead_CountContacts, m_objContactsRead.m_aryLiContactsAll.Count),
+                                Dollar(Strings.MsgBoxFile_ContactsInDatabase, clsDataRecordsMainManager.TheContactsAll.m_aryLiContactsAll.Count),
+                                Dollar(Strings.MsgBoxFile_ReadDuration, (Now - datStart).TotalSeconds.ToString("0.0")), Strings.MsgBoxFile_ReplaceContactsInDatabaseWithReadContacts),
+                    MsgBox.enButtons.YesNo, MsgBox.enDefaultBt.vbDefaultButton1, AddressOf ReplaceContacts_done)
+    End Sub
+
+    Private Sub ReplaceContacts_done(ByVal result As DialogResult)
+        If result = DialogResult.Yes Then
+            TakeReadContacts(True)
+        Else
+            MsgBox.Show(Strings.MsgBoxFile_AddReadContactsToContactsInDatabase, MsgBox.enButtons.YesNo, MsgBox.enDefaultBt.vbDefaultButton1, AddressOf AddContacts_done)
+        End If
+    End Sub
+
+    Private Sub AddContacts_done(ByVal result As DialogResult)
+        If result = DialogResult.Yes Then TakeReadContacts(False)
+        Me.BringToFront()
+    End Sub
+
+#End Region
+
+#Region "CSV file"
+
+    Private Sub DoWriteContactDataInCSVFileDialog()
+        ActivatedFromExtern = False
+        objfrmWriteContactDataInCSVFile.Start_frmWriteContactDataInCSVFile(txtFilter_Text)
+        objfrmWriteContactDataInCSVFile.Show()
+        objfrmWriteContactDataInCSVFile.BringToFront()
+    End Sub
+
+    Private Sub WriteContactDataInCSVFile_Done(ByVal result As DialogResult, ByVal strContactSelectionTypPara As String, ByVal strContactDataFieldsTypPara As String, ByVal strFileNameAndPath As String) Handles objfrmWriteContactDataInCSVFile.Done
+        Me.BringToFront()
+        If result = DialogResult.OK Then
+            m_WriteContactDataInCSVFile_ContactSelectionTyp = strContactSelectionTypPara
+            m_WriteContactDataInCSVFile_ContactDataFieldsTyp = strContactDataFieldsTypPara
+            m_WriteContactDataInCSVFile_FileNameAndPath = strFileNameAndPath
+            AddCommand("MakeWriteContactDataInCSVFile")
+        End If
+    End Sub
+
+    Private Sub DoWriteContactDataInCSVFile()
+        Dim intContactsWritten As Integer
+        Try
+            ContactPresenter.WriteContactDataInCSVFileHelper(m_WriteContactDataInCSVFile_ContactSelectionTyp, m_WriteContactDataInCSVFile_ContactDataFieldsTyp, m_WriteContactDataInCSVFile_FileNameAndPath, intContactsWritten)
+            ReportWritten(True, m_WriteContactDataInCSVFile_FileNameAndPath, intContactsWritten, Strings.MsgBoxFile_Written)
+        Catch ex As Exception
+            ReportWritten(False, m_WriteContactDataInCSVFile_FileNameAndPath, 0, "")
+        End Try
+    End Sub
+
+#End Region
+
+#Region "vCard import and export"
+
+    Private Function WriteVCardFile(ByVal strFileNameAndPath As String, ByVal lstContacts As List(Of clsDataRecordContact)) As Boolean
+        Try
+            vCardFile.Write(strFileNameAndPath, lstContacts.Select(AddressOf clsContactVCard.ToVCard))
+            Return True
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
+    Private Sub DoMenuImportDialog()
+        ActivatedFromExtern = False
+        objfrmImport.Start_frmImport(m_ImportOrExportContactDataInFileOrFolder_Delete)
+        objfrmImport.Show()
+        objfrmImport.BringToFront()
+    End Sub
+
+    Private Sub Import_Done(ByVal result As DialogResult, ByVal enImportTyp As clsContactDefines.enImportExportTyp, ByVal strFileNameAndPath As String, ByVal boDelete As Boolean) Handles objfrmImport.Done
+        Me.BringToFront()
+        If result <> DialogResult.OK Then Exit Sub
+        m_ImportOrExportContactDataInFileOrFolder_FileNameAndPath = strFileNameAndPath
+        m_ImportOrExportContactDataInFileOrFolder_Delete = boDelete
+        If enImportTyp = clsContactDefines.enImportExportTyp.ImportExportTyp_AllVCardFilesInFolder Then
+            AddCommand("MakeImportAllVCardFilesInFolder")
+        Else
+            AddCommand("MakeImportVCardFileWithOneOrManyVCards")
+        End If
+    End Sub
+
+    Private Sub DoImportVCardFileWithOneOrManyVCards()
+        ImportVCardFiles({m_ImportOrExportContactDataInFileOrFolder_FileNameAndPath})
+    End Sub
+
+    Private Sub DoImportAllVCardFilesInFolder()
+        Try
+            ImportVCardFiles(Directory.GetFiles(m_ImportOrExportContactDataInFileOrFolder_FileNameAndPath).Where(
+                             Function(f) Path.GetFileName(f).ToUpper Like clsContactDefines.C_VCARD_SEARCHPATTERN_FILE_EXT))
+        Catch ex As Exception
+            ImportVCardFiles({})
+        End Try
+    End Sub
+
+    Private Sub ImportVCardFiles(ByVal lstFiles As IEnumerable(Of String))
+        m_objContactsRead = New clsDataRecordsMainManager.clsContactsAll
+        For Each strFile As String In lstFiles
+            Try
+                m_objContactsRead.m_aryLiContactsAll.AddRange(vCardFile.Read(strFile).Select(AddressOf clsContactVCard.FromVCard))
+            Catch ex As Exception
+            End Try
+        Next
+        Dim intCount As Integer = m_objContactsRead.m_aryLiContactsAll.Count
+        TakeReadContacts(m_ImportOrExportContactDataInFileOrFolder_Delete)
+        ShowReport(Dollar(Strings.MsgBoxRead_CountContacts, intCount))
+    End Sub
+
+    Private Sub DoMenuExportDialog()
+        ActivatedFromExtern = False
+        objfrmExport.Start_frmExport()
+        objfrmExport.Show()
+        objfrmExport.BringToFront()
+    End Sub
+
+    Private Sub Export_Done(ByVal result As DialogResult, ByVal enExportTyp As clsContactDefines.enImportExportTyp, ByVal strContactSelectionTyp As String, ByVal strFileNameAndPath As String) Handles objfrmExport.Done
+        Me.BringToFront()
+        If result <> DialogResult.OK Then Exit Sub
+        m_ImportOrExportContactDataInFileOrFolder_ContactSelectionTyp = strContactSelectionTyp
+        m_ImportOrExportContactDataInFileOrFolder_FileNameAndPath = strFileNameAndPath
+        Select Case enExportTyp
+            Case clsContactDefines.enImportExportTyp.ImportExportTyp_VCardFileWithOneOrManyVCards
+                AddCommand("MakeExportVCardFileWithOneOrManyVCards")
+            Case clsContactDefines.enImportExportTyp.ImportExportTyp_AllVCardFilesInFolder
+                AddCommand("MakeExportAllVCardFilesInFolder")
+            Case Else
+                AddCommand("MenuWriteContactDataInCSVFile")
+        End Select
+    End Sub
+
+    Private Sub DoExportVCardFileWithOneOrManyVCards()
+        Dim strFile As String = m_ImportOrExportContactDataInFileOrFolder_FileNameAndPath
+        Dim lstContacts As List(Of clsDataRecordContact) = ContactPresenter.SelectedContacts(m_ImportOrExportContactDataInFileOrFolder_ContactSelectionTyp)
+        Directory.CreateDirectory(Path.GetDirectoryName(strFile))
+        ReportWritten(WriteVCardFile(strFile, lstContacts), strFile, lstContacts.Count, Strings.MsgBoxFile_Written)
+    End Sub
+
+    ''' <summary>One vCard file per contact, named by its ItemID and file-as text.</summary>
+    Private Sub DoExportAllVCardFilesInFolder()
+        Dim strFolder As String = m_ImportOrExportContactDataInFileOrFolder_FileNameAndPath
+        Dim lstContacts As List(Of clsDataRecordContact) = ContactPresenter.SelectedContacts(m_ImportOrExportContactDataInFileOrFolder_ContactSelectionTyp)
+        Dim boWritten As Boolean = True
+        Directory.CreateDirectory(strFolder)
+        For Each objContact As clsDataRecordContact In lstContacts
+            Dim strName As String = objContact.ItemID & "_" & String.Join("_", If(objContact.FileAs, "").Split(Path.GetInvalidFileNameChars))
+            boWritten = boWritten And WriteVCardFile(Path.Combine(strFolder, strName & clsContactDefines.C_FILENAME_TYP_VCF), New List(Of clsDataRecordContact) From {objContact})
+        Next
+        ReportWritten(boWritten, strFolder, lstContacts.Count, Strings.MsgBoxFolder_Written)
+    End Sub
+
+#End Region
+
+End Class
