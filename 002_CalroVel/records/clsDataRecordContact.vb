@@ -13,7 +13,7 @@ Public Class clsDataRecordContact
     Public Property ItemID As Integer
     Public Property Anniversary As Date
     Public Property Birthday As Date
-    Public Property FileAsIntern As String
+    <XmlIgnore()> Public Property FileAsIntern As String
 
     Public Property AssistantName As String
     Public Property AssistantTelephoneNumber As String
@@ -60,7 +60,7 @@ Public Class clsDataRecordContact
     Public Property Title As String
     Public Property WebPage As String
 
-    <XmlIgnore()> Public Property FileAs As String
+    Public Property FileAs As String
         Get
             Return FileAsIntern
         End Get
