@@ -35,6 +35,13 @@ Friend Module TestApp
         Application.DoEvents()
     End Sub
 
+    ''' <summary>What the stand-in writes (speech, braille, beep, mail, dial lines) from now on.</summary>
+    Public Function CaptureOutput() As StringWriter
+        Dim objOutput As New StringWriter
+        Console.SetOut(objOutput)
+        Return objOutput
+    End Function
+
     Public Sub Click(ByVal objApp As clsAppContacts, ByVal objItem As MenuItem)
         objItem.PerformClick()
         Pump(objApp)
