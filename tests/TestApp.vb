@@ -18,6 +18,7 @@ Friend Module TestApp
             objForm.Dispose()
         Next
         If boNewFolders Then NewFolders()
+        Reset_LocalisedFieldName()
         Dim objApp As New clsAppContacts
         objApp.Show()
         objApp.IsActive = True
@@ -48,7 +49,7 @@ Friend Module TestApp
     End Sub
 
     Public Function OpenForm(Of T As Form)() As T
-        Return Application.OpenForms.OfType(Of T).Last
+        Return Application.OpenForms.OfType(Of T).Last(Function(f) f.Visible)
     End Function
 
     ''' <summary>Presses a button of the stand-in's open message box.</summary>

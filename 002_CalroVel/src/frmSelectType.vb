@@ -19,8 +19,8 @@ Public Class frmSelectType
         MyBase.New()
         InitializeComponent()
         m_strSection = strSection
-        BrailleFieldMode = enBrailleFieldMode
         MyNew()
+        BrailleFieldMode = enBrailleFieldMode
     End Sub
 
     Private Sub MyNew()
