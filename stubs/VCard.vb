@@ -90,7 +90,7 @@ Namespace ProntoVCard
                 Dim c As Char = strValue(i)
                 If c = "\"c AndAlso i + 1 < strValue.Length Then
                     i += 1
-                    sbValue.Append(If("nN".Contains(strValue(i)), vbLf, CStr(strValue(i))))
+                    sbValue.Append(If("nN".Contains(strValue(i)), vbCrLf, CStr(strValue(i))))
                 ElseIf c = ";"c Then
                     lstValues.Add(sbValue.ToString)
                     sbValue.Clear()

@@ -1,0 +1,150 @@
+''' <summary>Saving, writing, reading, importing and exporting contacts through the window's commands.</summary>
+Public Class FileExchangeTests
+
+    Private Shared Function AppWithContacts() As clsAppContacts
+        Dim objApp As clsAppContacts = StartApp()
+        EnterContact(objApp, True, "FirstName", "Ann", "LastName", "Smith", "HomeTelephoneNumber", "111", "Birthday", #3/5/1980#.ToShortDateString, "Body", "a; b, c" & vbCrLf & "d")
+        EnterContact(objApp, True, "FirstName", "Bob", "LastName", "Jones", "CompanyName", "Acme", "Email1Address", "bob@example.org", "HomeAddressCity", "Bern")
+        Click(objApp, objApp.MenuNBFirstRec)
+        Return objApp
+    End Function
+
+    Private Shared Function StorageCard(ByVal strName As String) As String
+        Return Path.Combine(Pronto.Strings.Pathes.StorageCard, strName)
+    End Function
+
+    ''' <summary>Confirms the report window and returns its text.</summary>
+    Private Shared Function Report(ByVal objApp As clsAppContacts) As String
+        Dim objReport As frmMessageBox = OpenForm(Of frmMessageBox)()
+        Dim strText As String = objReport.txtName.Text
+        objReport.btnOK.PerformClick()
+        Pump(objApp)
+        Return strText
+    End Function
+
+    Private Shared Function Contacts() As List(Of clsDataRecordContact)
+        Return clsDataRecordsMainManager.TheContactsAll.m_aryLiContactsAll
+    End Function
+
+    <Fact>
+    Public Sub SaveDatabaseAsVCardAndXMLWithOverwrite()
+        Dim objApp As clsAppContacts = AppWithContacts()
+        For Each intFileTyp As Integer In {0, 1, 1}
+            Click(objApp, objApp.MI_SaveContactDatabase)
+            Dim objSave As frmSaveContactDatabaseAs = OpenForm(Of frmSaveContactDatabaseAs)()
+            objSave.LB_FileTyp.SelectedIndex = intFileTyp
+            Dim boExists As Boolean = File.Exists(StorageCard("Pronto_Contacts.xml"))
+            objSave.BT_OK.PerformClick()
+            If boExists Then AnswerMsgBox(objApp, "Yes")
+            Pump(objApp)
+            Assert.Contains("2 contacts were written.", Report(objApp))
+        Next
+        Dim strVCF As String = File.ReadAllText(StorageCard("Pronto_Contacts.vcf"))
+        Assert.Contains("N:Smith;Ann;;;" & vbCrLf, strVCF)
+        Assert.Contains("NOTE:a\; b\, c\nd", strVCF)
+        Dim objRead As New clsDataRecordsMainManager.clsContactsAll
+        Assert.True(clsDataRecordsStoreManager.DataRecords_Read_XML(StorageCard("Pronto_Contacts.xml"), objRead))
+        Assert.Equal("Bern", objRead.m_aryLiContactsAll(1).HomeAddressCity)
+    End Sub
+
+    <Fact>
+    Public Sub WriteAndReadBinaryAndXMLFilesReplacingAndAdding()
+        Dim objApp As clsAppContacts = AppWithContacts()
+        For Each intFileTyp As Integer In {0, 1}
+            Click(objApp, objApp.MenuWriteContactDataInXMLFile)
+            Dim objFile As frmWriteContactDataInXMLFile = OpenForm(Of frmWriteContactDataInXMLFile)()
+            objFile.LB_FileTyp.SelectedIndex = intFileTyp
+            objFile.BT_OK.PerformClick()
+            Pump(objApp)
+            Assert.Contains("The file was written in", Report(objApp))
+        Next
+        Assert.True(File.Exists(StorageCard("Pronto_Contacts.bin")))
+        For Each strAnswers As String In {"Yes", "No Yes", "No No"}
+            Click(objApp, objApp.MenuReadContactDataInXMLFile)
+            Dim objFile As frmWriteContactDataInXMLFile = OpenForm(Of frmWriteContactDataInXMLFile)()
+            objFile.LB_FileTyp.SelectedIndex = If(strAnswers = "Yes", 0, 1)
+            objFile.BT_OK.PerformClick()
+            Pump(objApp)
+            Assert.Contains("2 contacts have been read.", OpenForm(Of Pronto.StandardDialogs.MsgBox).Controls.OfType(Of Label).Single.Text)
+            For Each strAnswer As String In strAnswers.Split(" "c)
+                AnswerMsgBox(objApp, strAnswer)
+            Next
+            Assert.Equal(If(strAnswers = "Yes", 2, 4), Contacts.Count)
+        Next
+        Assert.Equal({"Ann", "Bob", "Ann", "Bob"}, Contacts.Select(Function(c) c.FirstName))
+        Assert.Equal({1, 2, 3, 4}, Contacts.Select(Function(c) c.ItemID))
+        clsDataRecordsMainManager.Init_clsDataRecordsMainManager()
+        Assert.Equal(4, Contacts.Count)
+    End Sub
+
+    <Fact>
+    Public Sub CSVFileForASelectionAndFieldChoice()
+        Dim objApp As clsAppContacts = AppWithContacts()
+        Click(objApp, objApp.MI_Export)
+        Dim objExport As frmExport = OpenForm(Of frmExport)()
+        objExport.LB_ExportTyp.SelectedIndex = 2
+        objExport.BT_OK.PerformClick()
+        Pump(objApp)
+        Dim objCSV As frmWriteContactDataInCSVFile = OpenForm(Of frmWriteContactDataInCSVFile)()
+        objCSV.LB_ContactSelection.SelectedIndex = 1
+        objCSV.LB_ContactDataFields.SelectedIndex = 1
+        objCSV.BT_OK.PerformClick()
+        Pump(objApp)
+        Assert.Contains("1 contacts were written.", Report(objApp))
+        Assert.Equal({"FirstName,LastName,HomeTelephoneNumber,HomeAddressCity,HomeAddressStreet", "Bob,Jones,,Bern,"}, File.ReadAllLines(StorageCard("Pronto_Contacts.csv")))
+    End Sub
+
+    <Fact>
+    Public Sub ExportAndImportVCardsRoundTrip()
+        Dim objApp As clsAppContacts = AppWithContacts()
+        Dim lstBefore As List(Of clsDataRecordContact) = Contacts.ToList
+        For Each intExportTyp As Integer In {0, 1}
+            Click(objApp, objApp.MI_Export)
+            Dim objExport As frmExport = OpenForm(Of frmExport)()
+            objExport.LB_ExportTyp.SelectedIndex = intExportTyp
+            objExport.BT_OK.PerformClick()
+            Pump(objApp)
+            Assert.Contains("2 contacts were written.", Report(objApp))
+        Next
+        Assert.Equal(3, Directory.GetFiles(StorageCard("Contact"), "*.vcf").Length)
+        For Each intImportTyp As Integer In {0, 1}
+            Click(objApp, objApp.MI_Import)
+            Dim objImport As frmImport = OpenForm(Of frmImport)()
+            objImport.LB_ImportTyp.SelectedIndex = intImportTyp
+            objImport.TB_Path.Text = StorageCard(If(intImportTyp = 0, "Contact/Pronto_Contacts.vcf", "Contact"))
+            objImport.CB_Replace.Checked = intImportTyp = 0
+            objImport.BT_OK.PerformClick()
+            Pump(objApp)
+            Assert.Contains(If(intImportTyp = 0, "2", "4") & " contacts have been read.", Report(objApp))
+        Next
+        Assert.Equal(6, Contacts.Count)
+        For i As Integer = 0 To 1
+            Dim objBefore As clsDataRecordContact = lstBefore(i)
+            For Each objProperty As Reflection.PropertyInfo In GetType(clsDataRecordContact).GetProperties.Where(Function(p) Not p.Name.StartsWith("ItemID"))
+                Assert.Equal(objProperty.GetValue(objBefore, Nothing), objProperty.GetValue(Contacts(i), Nothing))
+            Next
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub VCardReaderUnfoldsUnescapesAndSplitsCards()
+        Dim objApp As clsAppContacts = StartApp()
+        Directory.CreateDirectory(StorageCard("in"))
+        File.WriteAllText(StorageCard("in/two.VCF"), "BEGIN:VCARD" & vbCrLf & "VERSION:2.1" & vbCrLf & "N:Mül" & vbCrLf & " ler;Hans" & vbCrLf &
+                          "item1.TEL;TYPE=work,voice:22" & vbCrLf & "TEL;CELL:33" & vbCrLf & "ADR;TYPE=HOME:;;Main St\, 1;Bern;;3000;CH" & vbCrLf &
+                          "BDAY:1970-01-02" & vbCrLf & "END:VCARD" & vbCrLf & "BEGIN:VCARD" & vbLf & "FN:Only Name" & vbLf & "END:VCARD" & vbLf)
+        File.WriteAllText(StorageCard("in/none.vcf"), "no vCard here")
+        Click(objApp, objApp.MI_Import)
+        Dim objImport As frmImport = OpenForm(Of frmImport)()
+        objImport.LB_ImportTyp.SelectedIndex = 1
+        objImport.TB_Path.Text = StorageCard("in")
+        objImport.BT_OK.PerformClick()
+        Pump(objApp)
+        Assert.Contains("2 contacts have been read.", Report(objApp))
+        Dim objHans As clsDataRecordContact = Contacts(0)
+        Assert.Equal({"Müller", "Hans", "22", "33", "Main St, 1", "3000", "CH"}, {objHans.LastName, objHans.FirstName, objHans.BusinessTelephoneNumber, objHans.MobileTelephoneNumber, objHans.HomeAddressStreet, objHans.HomeAddressPostalCode, objHans.HomeAddressCountry})
+        Assert.Equal(#1/2/1970#, objHans.Birthday)
+        Assert.Equal("Only Name", Contacts(1).FileAs)
+    End Sub
+
+End Class
