@@ -57,7 +57,6 @@ Public Class DialogTests
         objMask.BT_Cancel.PerformClick()
         Pump(objApp)
         Assert.Equal("Bob Jones 221", objApp.txtDisplay.Text)
-        clsContactSettings.ActiveSetting_SortByDisplayMasterMask = 1
         Click(objApp, objApp.MenuSelectMaskProfile)
         objMask.CB_DisplayMasterMask.SelectedIndex = 2
         objMask.CB_EditMask.SelectedIndex = 3
@@ -67,8 +66,14 @@ Public Class DialogTests
         Assert.Equal({"33,23,19,20,21", "33,23,4,1"}, {objApp.txtListType.Text, objApp.txtEditType.Text})
         Assert.Equal("Jones Bob", objApp.txtDisplay.Text)
         Assert.Equal("0", clsContactSettings.ActiveSetting_DisplayDetailMaskProfilePosition)
-        Click(objApp, objApp.MenuNBNextRec)
-        Assert.Equal("Smith Ann ann@example.org", objApp.txtDisplay.Text)
+        ' Sorted by the display master mask, a new master mask sorts the list again: by first name here.
+        clsContactSettings.ActiveSetting_SortByDisplayMasterMask = 1
+        Click(objApp, objApp.MenuSelectMaskProfile)
+        objMask.CB_DisplayMasterMask.SelectedIndex = 0
+        objMask.BT_OK.PerformClick()
+        Pump(objApp)
+        Click(objApp, objApp.MenuNBFirstRec)
+        Assert.Equal("Ann Smith", objApp.txtDisplay.Text)
     End Sub
 
     <Fact>

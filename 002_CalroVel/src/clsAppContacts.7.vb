@@ -233,7 +233,7 @@ Partial Public Class clsAppContacts
             NoneFound = TheclsContactHelper.TheContactsItemIDs.Count = 0
         End Sub
 
-        Public Function MatchesFilter(ByVal objContact As clsDataRecordContact) As Boolean
+        Private Function MatchesFilter(ByVal objContact As clsDataRecordContact) As Boolean
             Dim boResult As Boolean = True
             Dim strJoin As String = "and"
             For Each strCondition As String In FilterRule.Split(","c)
