@@ -1,4 +1,3 @@
-Imports System.Threading
 Imports Pronto.Applications
 Imports Pronto.StandardDialogs
 
