@@ -13,6 +13,13 @@ Public Class StoreTests
         Return objContact
     End Function
 
+    ''' <summary>A file's path in a new, empty folder.</summary>
+    Private Shared Function NewFile(ByVal strName As String) As String
+        Dim strFolder As String = NewFolders()
+        Directory.CreateDirectory(strFolder)
+        Return Path.Combine(strFolder, strName)
+    End Function
+
     Private Shared Sub AssertSameContacts(ByVal lstExpected As List(Of clsDataRecordContact), ByVal lstActual As List(Of clsDataRecordContact))
         Assert.Equal(lstExpected.Count, lstActual.Count)
         For i As Integer = 0 To lstExpected.Count - 1
@@ -46,8 +53,7 @@ Public Class StoreTests
 
     <Fact>
     Public Sub XMLFileRoundTripHoldsEachFieldOnce()
-        Dim strFile As String = Path.Combine(NewFolders(), "contacts.xml")
-        Directory.CreateDirectory(Path.GetDirectoryName(strFile))
+        Dim strFile As String = NewFile("contacts.xml")
         Dim objWritten As New clsContactsAll
         objWritten.m_aryLiContactsAll.AddRange({FullContact(1), FullContact(2)})
         Assert.True(clsDataRecordsStoreManager.DataRecords_Write_XML(strFile, objWritten))
@@ -61,8 +67,7 @@ Public Class StoreTests
 
     <Fact>
     Public Sub BinaryFileRoundTripThroughMySerializer()
-        Dim strFile As String = Path.Combine(NewFolders(), "contacts.bin")
-        Directory.CreateDirectory(Path.GetDirectoryName(strFile))
+        Dim strFile As String = NewFile("contacts.bin")
         Dim objWritten As New clsContactsAll
         objWritten.m_aryLiContactsAll.AddRange({FullContact(1), FullContact(2)})
         Assert.True(clsDataRecordsStoreManager.DataRecords_Write_Bin(strFile, objWritten))
@@ -89,8 +94,7 @@ Public Class StoreTests
 
     <Fact>
     Public Sub MySerializerLeavesOutNullKeepsEmptyAndSkipsUnknownSlots()
-        Dim strFile As String = Path.Combine(NewFolders(), "contacts.bin")
-        Directory.CreateDirectory(Path.GetDirectoryName(strFile))
+        Dim strFile As String = NewFile("contacts.bin")
         Dim objWritten As New clsContactsAll
         objWritten.m_aryLiContactsAll.Add(New clsDataRecordContact With {.ItemID = 3, .FirstName = ""})
         clsDataRecordsStoreManager.DataRecords_Write_Bin(strFile, objWritten)

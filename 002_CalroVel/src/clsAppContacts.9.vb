@@ -81,15 +81,16 @@ Partial Public Class clsAppContacts
 #Region "XML and binary files"
 
     Private Sub DoWriteContactDataInXMLFileDialog()
-        ActivatedFromExtern = False
-        objfrmWriteContactDataInXMLFile.Start_frmWriteContactDataInXMLFile(True)
-        objfrmWriteContactDataInXMLFile.Show()
-        objfrmWriteContactDataInXMLFile.BringToFront()
+        ShowContactDataInXMLFileDialog(True)
     End Sub
 
     Private Sub DoReadContactDataInXMLFileDialog()
+        ShowContactDataInXMLFileDialog(False)
+    End Sub
+
+    Private Sub ShowContactDataInXMLFileDialog(ByVal boWriteXMLFile As Boolean)
         ActivatedFromExtern = False
-        objfrmWriteContactDataInXMLFile.Start_frmWriteContactDataInXMLFile(False)
+        objfrmWriteContactDataInXMLFile.Start_frmWriteContactDataInXMLFile(boWriteXMLFile)
         objfrmWriteContactDataInXMLFile.Show()
         objfrmWriteContactDataInXMLFile.BringToFront()
     End Sub
