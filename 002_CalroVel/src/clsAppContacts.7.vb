@@ -210,9 +210,15 @@ Partial Public Class clsAppContacts
 
         ''' <summary>Goes to the first contact in list order whose line starts with the text, ignoring case.</summary>
         Public Sub NavigateToContactStartsWith(ByVal strStartsWith As String)
-            Dim intPosition As Integer = TheclsContactHelper.TheContactsItemIDs.FindIndex(
-                Function(id) ContactLine(clsDataRecordsMainManager.TheContactWithItemID(id)).StartsWith(strStartsWith, StringComparison.CurrentCultureIgnoreCase))
-            NavigateToContact(intPosition + 1)
+            Dim intPosition As Integer = 0
+            For Each intItemID As Integer In TheclsContactHelper.TheContactsItemIDs
+                intPosition += 1
+                If ContactLine(clsDataRecordsMainManager.TheContactWithItemID(intItemID)).StartsWith(strStartsWith, StringComparison.CurrentCultureIgnoreCase) Then
+                    NavigateToContact(intPosition)
+                    Exit Sub
+                End If
+            Next
+            NavigateToContact(0)
         End Sub
 
 #End Region
@@ -349,7 +355,11 @@ Partial Public Class clsAppContacts
         Private Sub RenewFileAs(ByVal boFileAsChanged As Boolean, ByVal boLastNameOrFirstNameOrCompanyChanged As Boolean)
             Dim objContact As clsDataRecordContact = GetCurrentContact()
             If objContact Is Nothing OrElse boFileAsChanged OrElse Not boLastNameOrFirstNameOrCompanyChanged Then Exit Sub
-            Dim strNames As String = String.Join(", ", New String() {objContact.LastName, objContact.FirstName}.Where(Function(s) Not String.IsNullOrEmpty(s)))
+            Dim strNames As String = If(objContact.LastName, "")
+            If Not String.IsNullOrEmpty(objContact.FirstName) Then
+                If strNames.Length > 0 Then strNames &= ", "
+                strNames &= objContact.FirstName
+            End If
             objContact.FileAs = If(strNames.Length > 0, strNames, objContact.CompanyName)
         End Sub
 
@@ -365,8 +375,10 @@ Partial Public Class clsAppContacts
             Dim lstIDs As List(Of Integer) = TheclsContactHelper.TheContactsItemIDs
             Dim intItemID As Integer = TheclsContactHelper.ItemId
             lstIDs.Remove(intItemID)
-            Dim intPosition As Integer = lstIDs.FindIndex(Function(id) CompareContacts(intItemID, id) < 0)
-            If intPosition < 0 Then intPosition = lstIDs.Count
+            Dim intPosition As Integer = 0
+            While intPosition < lstIDs.Count AndAlso CompareContacts(intItemID, lstIDs(intPosition)) >= 0
+                intPosition += 1
+            End While
             lstIDs.Insert(intPosition, intItemID)
             TheclsContactHelper.DBIndex = intPosition + 1
             NoneFound = False
@@ -405,7 +417,10 @@ Partial Public Class clsAppContacts
             Dim objContact As clsDataRecordContact = clsDataRecordsMainManager.TheContactWithItemID(intItemID)
             Dim lstFields As List(Of Integer) = MaskFieldNumbers(DisplayMasterMaskFields)
             If boSearchDetailToo Then lstFields.AddRange(DetailFields)
-            Return lstFields.Exists(Function(f) clsDataRecordContactHelper.GetField(objContact, FieldCode(f)).IndexOf(strText, StringComparison.CurrentCultureIgnoreCase) >= 0)
+            For Each intField As Integer In lstFields
+                If clsDataRecordContactHelper.GetField(objContact, FieldCode(intField)).IndexOf(strText, StringComparison.CurrentCultureIgnoreCase) >= 0 Then Return True
+            Next
+            Return False
         End Function
 
         ''' <summary>Looks for the text from position intFrom towards intTo; on a find that contact becomes current.</summary>

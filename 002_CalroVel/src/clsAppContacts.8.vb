@@ -214,14 +214,17 @@ Partial Public Class clsAppContacts
 
     ''' <summary>Puts the saved selections into the window; where nothing is saved the designer's texts stay.</summary>
     Private Sub LoadUserSettings()
-        For Each objPair As KeyValuePair(Of Pronto.Controls.TextBox, String) In New Dictionary(Of Pronto.Controls.TextBox, String) From {
-                {txtListType, "LISTTYP"}, {txtEditType, "EDITTYP"}, {txtFilterType, "FILTERTYP"}}
-            Dim strValue As String = clsXMLContactUser.Get_ContactUserSelected(objPair.Value)
-            If strValue.Length > 0 Then objPair.Key.Text = strValue
-        Next
+        LoadUserSetting(txtListType, "LISTTYP")
+        LoadUserSetting(txtEditType, "EDITTYP")
+        LoadUserSetting(txtFilterType, "FILTERTYP")
         txtSortType.Text = clsContactSettings.ActiveSetting_SortByFieldOrDisplayMask
         Dim intMode As Integer
         If Integer.TryParse(clsXMLContactUser.Get_ContactUserSelected("BRFIELDMODE"), intMode) Then BrailleFieldMode = CType(intMode, BRFieldModes)
+    End Sub
+
+    Private Sub LoadUserSetting(ByVal objTextBox As Pronto.Controls.TextBox, ByVal strKey As String)
+        Dim strValue As String = clsXMLContactUser.Get_ContactUserSelected(strKey)
+        If strValue.Length > 0 Then objTextBox.Text = strValue
     End Sub
 
     Private Sub DoDefaultSettings()

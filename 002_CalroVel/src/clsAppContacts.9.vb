@@ -8,17 +8,20 @@ Partial Public Class clsAppContacts
     ''' <summary>Contacts read from a file, kept while the user is asked whether they replace the database's.</summary>
     Private m_objContactsRead As clsDataRecordsMainManager.clsContactsAll
 
+    Private WithEvents objfrmMessageBox As frmMessageBox
+
 #Region "Reports"
 
     ''' <summary>Shows the lines of a report in frmMessageBox.</summary>
     Private Sub ShowReport(ByVal ParamArray aryLines() As String)
-        Dim objfrmMessageBox As New frmMessageBox(Strings.txt_ApplicationContacts, String.Join(" ", aryLines))
-        AddHandler objfrmMessageBox.Done, Sub()
-                                              objfrmMessageBox.Close()
-                                              Me.BringToFront()
-                                          End Sub
+        objfrmMessageBox = New frmMessageBox(Strings.txt_ApplicationContacts, String.Join(" ", aryLines))
         ActivatedFromExtern = False
         objfrmMessageBox.Show()
+    End Sub
+
+    Private Sub MessageBox_Done() Handles objfrmMessageBox.Done
+        objfrmMessageBox.Close()
+        Me.BringToFront()
     End Sub
 
     ''' <summary>The message with "$" replaced by the value.</summary>
@@ -176,6 +179,7 @@ Partial Public Class clsAppContacts
             ContactPresenter.WriteContactDataInCSVFileHelper(m_WriteContactDataInCSVFile_ContactSelectionTyp, m_WriteContactDataInCSVFile_ContactDataFieldsTyp, m_WriteContactDataInCSVFile_FileNameAndPath, intContactsWritten)
             ReportWritten(True, m_WriteContactDataInCSVFile_FileNameAndPath, intContactsWritten, Strings.MsgBoxFile_Written)
         Catch ex As Exception
+            clsContactSettings.objclsLog.WriteLog("DoWriteContactDataInCSVFile " & m_WriteContactDataInCSVFile_FileNameAndPath & " " & ex.Message)
             ReportWritten(False, m_WriteContactDataInCSVFile_FileNameAndPath, 0, "")
         End Try
     End Sub
@@ -186,9 +190,14 @@ Partial Public Class clsAppContacts
 
     Private Function WriteVCardFile(ByVal strFileNameAndPath As String, ByVal lstContacts As List(Of clsDataRecordContact)) As Boolean
         Try
-            vCardFile.Write(strFileNameAndPath, lstContacts.Select(AddressOf clsContactVCard.ToVCard))
+            Dim lstCards As New List(Of vCard)
+            For Each objContact As clsDataRecordContact In lstContacts
+                lstCards.Add(clsContactVCard.ToVCard(objContact))
+            Next
+            vCardFile.Write(strFileNameAndPath, lstCards)
             Return True
         Catch ex As Exception
+            clsContactSettings.objclsLog.WriteLog("WriteVCardFile " & strFileNameAndPath & " " & ex.Message)
             Return False
         End Try
     End Function
@@ -217,20 +226,26 @@ Partial Public Class clsAppContacts
     End Sub
 
     Private Sub DoImportAllVCardFilesInFolder()
+        Dim lstFiles As New List(Of String)
         Try
-            ImportVCardFiles(Directory.GetFiles(m_ImportOrExportContactDataInFileOrFolder_FileNameAndPath).Where(
-                             Function(f) Path.GetFileName(f).ToUpper Like clsContactDefines.C_VCARD_SEARCHPATTERN_FILE_EXT))
+            For Each strFile As String In Directory.GetFiles(m_ImportOrExportContactDataInFileOrFolder_FileNameAndPath)
+                If Path.GetFileName(strFile).ToUpper Like clsContactDefines.C_VCARD_SEARCHPATTERN_FILE_EXT Then lstFiles.Add(strFile)
+            Next
         Catch ex As Exception
-            ImportVCardFiles({})
+            clsContactSettings.objclsLog.WriteLog("DoImportAllVCardFilesInFolder " & ex.Message)
         End Try
+        ImportVCardFiles(lstFiles)
     End Sub
 
     Private Sub ImportVCardFiles(ByVal lstFiles As IEnumerable(Of String))
         m_objContactsRead = New clsDataRecordsMainManager.clsContactsAll
         For Each strFile As String In lstFiles
             Try
-                m_objContactsRead.m_aryLiContactsAll.AddRange(vCardFile.Read(strFile).Select(AddressOf clsContactVCard.FromVCard))
+                For Each objCard As vCard In vCardFile.Read(strFile)
+                    m_objContactsRead.m_aryLiContactsAll.Add(clsContactVCard.FromVCard(objCard))
+                Next
             Catch ex As Exception
+                clsContactSettings.objclsLog.WriteLog("ImportVCardFiles " & strFile & " " & ex.Message)
             End Try
         Next
         Dim intCount As Integer = m_objContactsRead.m_aryLiContactsAll.Count
@@ -275,7 +290,9 @@ Partial Public Class clsAppContacts
         Directory.CreateDirectory(strFolder)
         For Each objContact As clsDataRecordContact In lstContacts
             Dim strName As String = objContact.ItemID & "_" & String.Join("_", If(objContact.FileAs, "").Split(Path.GetInvalidFileNameChars))
-            boWritten = boWritten And WriteVCardFile(Path.Combine(strFolder, strName & clsContactDefines.C_FILENAME_TYP_VCF), New List(Of clsDataRecordContact) From {objContact})
+            Dim lstContact As New List(Of clsDataRecordContact)
+            lstContact.Add(objContact)
+            boWritten = boWritten And WriteVCardFile(Path.Combine(strFolder, strName & clsContactDefines.C_FILENAME_TYP_VCF), lstContact)
         Next
         ReportWritten(boWritten, strFolder, lstContacts.Count, Strings.MsgBoxFolder_Written)
     End Sub

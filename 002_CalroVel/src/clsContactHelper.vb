@@ -92,7 +92,9 @@ Public Class clsContactHelper
             Case clsContactDefines.C_CONTACTDATAFIELDSTYPE_DETAILMASK
                 lstFields = clsAppContacts.clsContactPresenter.MaskFieldNumbers(m_objPresenter.DisplayDetailMaskFields)
             Case clsContactDefines.C_CONTACTDATAFIELDSTYPE_DISPLAYANDDETAILMASK
-                lstFields = clsAppContacts.clsContactPresenter.MaskFieldNumbers(m_objPresenter.DisplayMasterMaskFields & "," & m_objPresenter.DisplayDetailMaskFields).Distinct.ToList
+                For Each intField As Integer In clsAppContacts.clsContactPresenter.MaskFieldNumbers(m_objPresenter.DisplayMasterMaskFields & "," & m_objPresenter.DisplayDetailMaskFields)
+                    If Not lstFields.Contains(intField) Then lstFields.Add(intField)
+                Next
             Case Else
                 For intField As Integer = 1 To FieldMaxIndex - 1
                     lstFields.Add(intField)
@@ -100,10 +102,10 @@ Public Class clsContactHelper
         End Select
 
         Dim sbCSV As New StringBuilder
-        sbCSV.AppendLine(String.Join(",", lstFields.Select(Function(f) CSVValue(Get_LocalisedFieldNameLong(f)))))
+        sbCSV.AppendLine(CSVLine(lstFields, Nothing))
         intContactsWritten = 0
         For Each objContact As clsDataRecordContact In SelectedContacts(strContactSelectionTyp)
-            sbCSV.AppendLine(String.Join(",", lstFields.Select(Function(f) CSVValue(clsDataRecordContactHelper.GetField(objContact, FieldCode(f))))))
+            sbCSV.AppendLine(CSVLine(lstFields, objContact))
             intContactsWritten += 1
         Next
         File.WriteAllText(strFileNameAndPath, sbCSV.ToString, Encoding.UTF8)
@@ -113,7 +115,11 @@ Public Class clsContactHelper
     Public Function SelectedContacts(ByVal strContactSelectionTyp As String) As List(Of clsDataRecordContact)
         Select Case strContactSelectionTyp
             Case clsContactDefines.C_CONTACTSELECTIONTYPE_ALLFILTERED
-                Return TheContactsItemIDs.Select(Function(id) clsDataRecordsMainManager.TheContactWithItemID(id)).ToList
+                Dim lstFiltered As New List(Of clsDataRecordContact)
+                For Each intItemID As Integer In TheContactsItemIDs
+                    lstFiltered.Add(clsDataRecordsMainManager.TheContactWithItemID(intItemID))
+                Next
+                Return lstFiltered
             Case clsContactDefines.C_CONTACTSELECTIONTYPE_CURRENT
                 Dim lstCurrent As New List(Of clsDataRecordContact)
                 If Not IsTheContactNothing() Then lstCurrent.Add(clsDataRecordsMainManager.TheContact)
@@ -121,6 +127,19 @@ Public Class clsContactHelper
             Case Else
                 Return New List(Of clsDataRecordContact)(clsDataRecordsMainManager.TheContactsAll.m_aryLiContactsAll)
         End Select
+    End Function
+
+    ''' <summary>The fields' long names, or with a contact its values, as a CSV line.</summary>
+    Private Shared Function CSVLine(ByVal lstFields As List(Of Integer), ByVal objContact As clsDataRecordContact) As String
+        Dim lstValues As New List(Of String)
+        For Each intField As Integer In lstFields
+            If objContact Is Nothing Then
+                lstValues.Add(CSVValue(Get_LocalisedFieldNameLong(intField)))
+            Else
+                lstValues.Add(CSVValue(clsDataRecordContactHelper.GetField(objContact, FieldCode(intField))))
+            End If
+        Next
+        Return String.Join(",", lstValues)
     End Function
 
     ''' <summary>A value in quotes (quotes doubled) where it holds the separator, a quote or a line break.</summary>

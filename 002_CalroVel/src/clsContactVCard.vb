@@ -52,28 +52,60 @@ Public Class clsContactVCard
         New clsRow("X-OFFICE", "", "OfficeLocation")}
 
     Private Shared Function RowValues(ByVal objContact As clsDataRecordContact, ByVal objRow As clsRow) As List(Of String)
-        Return objRow.Fields.Select(Function(f) If(f.Length = 0, "", clsDataRecordContactHelper.GetField(objContact, f))).ToList
+        Dim lstValues As New List(Of String)
+        For Each strField As String In objRow.Fields
+            If strField.Length = 0 Then lstValues.Add("") Else lstValues.Add(clsDataRecordContactHelper.GetField(objContact, strField))
+        Next
+        Return lstValues
+    End Function
+
+    ''' <summary>The first row of the property's name and TYPEs whose fields are all still empty.</summary>
+    Private Shared Function FreeRow(ByVal objContact As clsDataRecordContact, ByVal objProperty As vCardProperty) As clsRow
+        For Each objRow As clsRow In m_aryRows
+            If objRow.Name = objProperty.Name AndAlso objProperty.HasTypes(objRow.Types) AndAlso String.Join("", RowValues(objContact, objRow)).Length = 0 Then Return objRow
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>True when the property has no TYPE but VOICE or PREF, which say nothing of home or work.</summary>
+    Private Shared Function IsUntyped(ByVal objProperty As vCardProperty) As Boolean
+        For Each strType As String In objProperty.Types
+            If strType.ToUpper <> "VOICE" AndAlso strType.ToUpper <> "PREF" Then Return False
+        Next
+        Return True
     End Function
 
     Public Shared Function ToVCard(ByVal objContact As clsDataRecordContact) As vCard
         Dim objCard As New vCard
         For Each objRow As clsRow In m_aryRows
             Dim lstValues As List(Of String) = RowValues(objContact, objRow)
-            If lstValues.Exists(Function(v) v.Length > 0) OrElse objRow.Name = "N" OrElse objRow.Name = "FN" Then
-                objCard.Properties.Add(New vCardProperty With {.Name = objRow.Name, .Types = objRow.Types.ToList, .Values = lstValues})
+            If String.Join("", lstValues).Length > 0 OrElse objRow.Name = "N" OrElse objRow.Name = "FN" Then
+                Dim objProperty As New vCardProperty
+                objProperty.Name = objRow.Name
+                objProperty.Types.AddRange(objRow.Types)
+                objProperty.Values = lstValues
+                objCard.Properties.Add(objProperty)
             End If
         Next
         Return objCard
     End Function
 
-    ''' <summary>A new contact (ItemID not set) with the fields of the vCard.</summary>
+    ''' <summary>
+    ''' A new contact (ItemID not set) with the fields of the vCard. An untyped TEL counts as a home
+    ''' number, an untyped EMAIL as an internet address.
+    ''' </summary>
     Public Shared Function FromVCard(ByVal objCard As vCard) As clsDataRecordContact
         Dim objContact As New clsDataRecordContact
         For Each objProperty As vCardProperty In objCard.Properties
-            Dim objRow As clsRow = Array.Find(m_aryRows, Function(r) r.Name = objProperty.Name AndAlso objProperty.HasTypes(r.Types) AndAlso
-                                                  RowValues(objContact, r).TrueForAll(Function(v) v.Length = 0))
+            If objProperty.Name = "TEL" AndAlso IsUntyped(objProperty) Then objProperty.Types.Add("HOME")
+            If objProperty.Name = "EMAIL" AndAlso IsUntyped(objProperty) Then objProperty.Types.Add("INTERNET")
+            Dim objRow As clsRow = FreeRow(objContact, objProperty)
             If objRow Is Nothing Then Continue For
-            If objRow.Fields.Length = 1 Then objProperty.Values = New List(Of String) From {objProperty.Value}
+            If objRow.Fields.Length = 1 Then
+                Dim strWhole As String = objProperty.Value
+                objProperty.Values.Clear()
+                objProperty.Values.Add(strWhole)
+            End If
             For i As Integer = 0 To Math.Min(objRow.Fields.Length, objProperty.Values.Count) - 1
                 Dim strValue As String = objProperty.Values(i)
                 If objRow.Fields(i).EndsWith("InternString") Then strValue = Left(strValue.Replace("-", ""), 8)

@@ -67,12 +67,16 @@ Public Class clsDataRecordsMainManager
     End Property
 
     Public Shared Function TheContactWithItemID(ByVal intItemID As Integer) As clsDataRecordContact
-        Return TheContactsAll.m_aryLiContactsAll.Find(Function(c) c.ItemID = intItemID)
+        For Each objContact As clsDataRecordContact In TheContactsAll.m_aryLiContactsAll
+            If objContact.ItemID = intItemID Then Return objContact
+        Next
+        Return Nothing
     End Function
 
     ''' <summary>Adds an empty contact with a new ItemID (the highest so far + 1).</summary>
     Public Shared Function AddContact() As clsDataRecordContact
-        Dim objContact As New clsDataRecordContact With {.ItemID = NextItemID()}
+        Dim objContact As New clsDataRecordContact
+        objContact.ItemID = NextItemID()
         TheContactsAll.m_aryLiContactsAll.Add(objContact)
         Return objContact
     End Function

@@ -29,23 +29,25 @@ Public Class clsXMLContactDef
     End Sub
 
     Public Shared Function StandardMaskProfiles() As List(Of clsContactSettings.clsMaskProfile)
-        Return New List(Of clsContactSettings.clsMaskProfile) From {
-            New clsContactSettings.clsMaskProfile(Strings.txt_Defaults, "23,33,31,25,29"),
-            New clsContactSettings.clsMaskProfile(Strings.txt_TelefoneMask, "33,23,31,35,13,24,6"),
-            New clsContactSettings.clsMaskProfile(Strings.txt_EMailMask, "33,23,19,20,21"),
-            New clsContactSettings.clsMaskProfile(Strings.txt_BirthdayMask, "33,23,4,1"),
-            New clsContactSettings.clsMaskProfile(Strings.txt_CompanyMask, "17,33,23,11,9,7,13"),
-            New clsContactSettings.clsMaskProfile(Strings.txt_Free1, "22,31,35"),
-            New clsContactSettings.clsMaskProfile(Strings.txt_Free2, "22,19")}
+        Dim lstProfiles As New List(Of clsContactSettings.clsMaskProfile)
+        lstProfiles.Add(New clsContactSettings.clsMaskProfile(Strings.txt_Defaults, "23,33,31,25,29"))
+        lstProfiles.Add(New clsContactSettings.clsMaskProfile(Strings.txt_TelefoneMask, "33,23,31,35,13,24,6"))
+        lstProfiles.Add(New clsContactSettings.clsMaskProfile(Strings.txt_EMailMask, "33,23,19,20,21"))
+        lstProfiles.Add(New clsContactSettings.clsMaskProfile(Strings.txt_BirthdayMask, "33,23,4,1"))
+        lstProfiles.Add(New clsContactSettings.clsMaskProfile(Strings.txt_CompanyMask, "17,33,23,11,9,7,13"))
+        lstProfiles.Add(New clsContactSettings.clsMaskProfile(Strings.txt_Free1, "22,31,35"))
+        lstProfiles.Add(New clsContactSettings.clsMaskProfile(Strings.txt_Free2, "22,19"))
+        Return lstProfiles
     End Function
 
     ''' <summary>Named filter rules: a name and the rule the filter dialog returns.</summary>
     Public Shared Function StandardFilterRules() As List(Of clsContactSettings.clsMaskProfile)
-        Return New List(Of clsContactSettings.clsMaskProfile) From {
-            New clsContactSettings.clsMaskProfile(Strings.txt_LastNameStartsWith, C_STANDARD_FILTERRULE),
-            New clsContactSettings.clsMaskProfile(Strings.txt_FirstNameStartsWith, "[FirstName] &>= $, and [FirstName] < +"),
-            New clsContactSettings.clsMaskProfile(Strings.txt_CompanyNameStartsWith, "[CompanyName] &>= $, and [CompanyName] < +"),
-            New clsContactSettings.clsMaskProfile(Strings.txt_HomeCityIs, "[HomeAddressCity] = $")}
+        Dim lstRules As New List(Of clsContactSettings.clsMaskProfile)
+        lstRules.Add(New clsContactSettings.clsMaskProfile(Strings.txt_LastNameStartsWith, C_STANDARD_FILTERRULE))
+        lstRules.Add(New clsContactSettings.clsMaskProfile(Strings.txt_FirstNameStartsWith, "[FirstName] &>= $, and [FirstName] < +"))
+        lstRules.Add(New clsContactSettings.clsMaskProfile(Strings.txt_CompanyNameStartsWith, "[CompanyName] &>= $, and [CompanyName] < +"))
+        lstRules.Add(New clsContactSettings.clsMaskProfile(Strings.txt_HomeCityIs, "[HomeAddressCity] = $"))
+        Return lstRules
     End Function
 
 End Class

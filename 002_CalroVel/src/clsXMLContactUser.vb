@@ -74,14 +74,26 @@ Public Class clsXMLContactUser
         WriteSettingsFile(C_FILENAME_USER, objSettings)
     End Sub
 
+    Private Shared Function NewUserSetting(ByVal strKey As String, ByVal strName As String, ByVal strValue As String) As clsUserSetting
+        Dim objSetting As New clsUserSetting
+        objSetting.Key = strKey
+        objSetting.Name = strName
+        objSetting.Value = strValue
+        Return objSetting
+    End Function
+
     Public Shared Function Get_ContactUserSelected(ByVal strKey As String) As String
-        Dim objSetting As clsUserSetting = SettingContactUserGeneral.Selected.Find(Function(s) s.Key = strKey)
-        Return If(objSetting Is Nothing, "", objSetting.Value)
+        For Each objSetting As clsUserSetting In SettingContactUserGeneral.Selected
+            If objSetting.Key = strKey Then Return objSetting.Value
+        Next
+        Return ""
     End Function
 
     Public Shared Sub Set_ContactUserGeneral(ByVal strKey As String, ByVal strValue As String)
-        SettingContactUserGeneral.Selected.RemoveAll(Function(s) s.Key = strKey)
-        SettingContactUserGeneral.Selected.Add(New clsUserSetting With {.Key = strKey, .Value = strValue})
+        For i As Integer = SettingContactUserGeneral.Selected.Count - 1 To 0 Step -1
+            If SettingContactUserGeneral.Selected(i).Key = strKey Then SettingContactUserGeneral.Selected.RemoveAt(i)
+        Next
+        SettingContactUserGeneral.Selected.Add(NewUserSetting(strKey, "", strValue))
     End Sub
 
     ''' <summary>
@@ -90,16 +102,29 @@ Public Class clsXMLContactUser
     ''' </summary>
     Public Shared Function Get_NamedStrings(ByVal strKey As String, ByVal lstStandard As List(Of clsContactSettings.clsMaskProfile)) As List(Of clsContactSettings.clsMaskProfile)
         Dim lstNamed As New List(Of clsContactSettings.clsMaskProfile)(lstStandard)
-        For Each objSetting As clsUserSetting In SettingContactUserGeneral.Named.FindAll(Function(n) n.Key = strKey)
-            lstNamed.RemoveAll(Function(p) p.strMaskProfileName = objSetting.Name)
+        For Each objSetting As clsUserSetting In SettingContactUserGeneral.Named
+            If objSetting.Key <> strKey Then Continue For
+            For i As Integer = lstNamed.Count - 1 To 0 Step -1
+                If lstNamed(i).strMaskProfileName = objSetting.Name Then lstNamed.RemoveAt(i)
+            Next
             lstNamed.Add(New clsContactSettings.clsMaskProfile(objSetting.Name, objSetting.Value))
         Next
         Return lstNamed
     End Function
 
+    ''' <summary>The position of the first named string of that value; 0 when there is none.</summary>
+    Public Shared Function NamedStringPosition(ByVal lstNamed As List(Of clsContactSettings.clsMaskProfile), ByVal strValue As String) As Integer
+        For i As Integer = 0 To lstNamed.Count - 1
+            If lstNamed(i).strMaskProfileFields = strValue Then Return i
+        Next
+        Return 0
+    End Function
+
     Public Shared Sub Set_NamedString(ByVal strKey As String, ByVal strName As String, ByVal strValue As String)
-        SettingContactUserGeneral.Named.RemoveAll(Function(n) n.Key = strKey AndAlso n.Name = strName)
-        SettingContactUserGeneral.Named.Add(New clsUserSetting With {.Key = strKey, .Name = strName, .Value = strValue})
+        For i As Integer = SettingContactUserGeneral.Named.Count - 1 To 0 Step -1
+            If SettingContactUserGeneral.Named(i).Key = strKey AndAlso SettingContactUserGeneral.Named(i).Name = strName Then SettingContactUserGeneral.Named.RemoveAt(i)
+        Next
+        SettingContactUserGeneral.Named.Add(NewUserSetting(strKey, strName, strValue))
         Write_ContactUserGeneral(SettingContactUserGeneral)
     End Sub
 
@@ -118,7 +143,7 @@ Public Class clsXMLContactUser
         For Each objField As FieldInfo In GetType(clsXMLContactLang.ContactFieldNamesUser).GetFields()
             For Each strKey As String In {"LONG", "SHORT"}
                 Dim strValue As String = CStr(objField.GetValue(If(strKey = "SHORT", objShortUser, objLongUser)))
-                If strValue.Length > 0 Then SettingContactUserGeneral.FieldNames.Add(New clsUserSetting With {.Key = strKey, .Name = objField.Name, .Value = strValue})
+                If strValue.Length > 0 Then SettingContactUserGeneral.FieldNames.Add(NewUserSetting(strKey, objField.Name, strValue))
             Next
         Next
         Write_ContactUserGeneral(SettingContactUserGeneral)

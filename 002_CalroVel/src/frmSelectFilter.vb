@@ -44,7 +44,7 @@ Public Class frmSelectFilter
                 LB_Rules.Items.Add(objRule.strMaskProfileName)
             Next
             Dim strActive As String = clsXMLContactUser.Get_ContactUserSelected(clsContactGlobal.C_XMLCONTACTSETTING_SECTION_FILTERTYP)
-            LB_Rules.SelectedIndex = Math.Max(0, m_lstRules.FindIndex(Function(r) r.strMaskProfileFields = strActive))
+            LB_Rules.SelectedIndex = clsXMLContactUser.NamedStringPosition(m_lstRules, strActive)
             TB_FilterValue.Focus()
         Catch ex As Exception
         End Try

@@ -56,7 +56,7 @@ Public Class frmSelectType
             For Each objType As clsContactSettings.clsMaskProfile In m_lstTypes
                 LB_Types.Items.Add(objType.strMaskProfileName)
             Next
-            LB_Types.SelectedIndex = Math.Max(0, m_lstTypes.FindIndex(Function(t) t.strMaskProfileFields = CurrentTypeStr()))
+            LB_Types.SelectedIndex = clsXMLContactUser.NamedStringPosition(m_lstTypes, CurrentTypeStr())
             LB_Types.Focus()
         Catch ex As Exception
         End Try
