@@ -37,8 +37,14 @@ Namespace Pronto
         Private Sub WatchFocus(ByVal Parent As Control)
             For Each Child As Control In Parent.Controls
                 AddHandler Child.Enter, AddressOf Control_Enter
+                AddHandler Child.TextChanged, AddressOf Control_TextChanged
                 WatchFocus(Child)
             Next
+        End Sub
+
+        ''' <summary>A braille display follows the text of the focused control as it changes.</summary>
+        Private Sub Control_TextChanged(ByVal sender As Object, ByVal e As EventArgs)
+            If m_Form.ActiveControl Is sender Then Control_Enter(sender, e)
         End Sub
 
         Private Sub Control_Enter(ByVal sender As Object, ByVal e As EventArgs)

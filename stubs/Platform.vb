@@ -1,6 +1,6 @@
 ' Stand-in for the device platform's app manager, controls, sound, folders, clock and memory
 ' readings (Pronto.AppManager, Pronto.Controls, Pronto.Audio, Pronto.Strings, Pronto.DateTime,
-' Pronto.Tools): plain desktop counterparts, reading from the runtime where it can.
+' Pronto.Tools): plain desktop counterparts, reading from the runtime and the machine where they can.
 Namespace Pronto
 
     Public Class AppManager
@@ -99,18 +99,27 @@ Namespace Pronto
 
         Public Class Memory
 
+            ''' <summary>A figure of the machine's /proc/meminfo in KB, 0 where it has none.</summary>
+            Private Shared Function MemInfoKb(ByVal Name As String) As Long
+                For Each strLine As String In File.ReadAllLines("/proc/meminfo")
+                    If strLine.StartsWith(Name & ":") Then Return CLng(strLine.Substring(Name.Length + 1).Replace("kB", "").Trim)
+                Next
+                Return 0
+            End Function
+
             Public Shared Function FreeRamInKb() As Long
-                Return GC.GetTotalMemory(False) \ 1024
+                Return MemInfoKb("MemAvailable")
             End Function
 
             Public Shared Sub PhysicalRam(ByRef Total As Long, ByRef Free As Long)
-                Total = Process.GetCurrentProcess.WorkingSet64 \ 1024
-                Free = 0
+                Total = MemInfoKb("MemTotal")
+                Free = MemInfoKb("MemFree")
             End Sub
 
+            ''' <summary>RAM and swap together.</summary>
             Public Shared Sub VirtualRam(ByRef Total As Long, ByRef Free As Long)
-                Total = Process.GetCurrentProcess.VirtualMemorySize64 \ 1024
-                Free = 0
+                Total = MemInfoKb("MemTotal") + MemInfoKb("SwapTotal")
+                Free = MemInfoKb("MemAvailable") + MemInfoKb("SwapFree")
             End Sub
 
         End Class

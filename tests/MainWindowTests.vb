@@ -109,10 +109,30 @@ Public Class MainWindowTests
         objKeyDown.Invoke(objApp, {New KeyEventArgs(Keys.D3)})
         Pump(objApp)
         Assert.Equal("Cid Miller", objApp.txtDisplay.Text)
+        Assert.Contains("braille: Cid Miller", objOutput.ToString)
         objKeyDown.Invoke(objApp, {New KeyEventArgs(Keys.D1)})
         Pump(objApp)
         Assert.Equal("Bob Jones 221", objApp.txtDisplay.Text)
         Assert.DoesNotContain("speech:", objOutput.ToString)
+        objApp.ActivatedFromExtern = True
+        GetType(Form).GetMethod("OnActivated", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(objApp, {EventArgs.Empty})
+        Assert.Contains("speech: Kontakte Bob Jones 221", objOutput.ToString)
+        Assert.Equal("Kontakte", ProntoVCard.vCardConst.sstrOwnVCFFolder)
+    End Sub
+
+    <Fact>
+    Public Sub ChangedContactMovesToItsSortedPlaceWithMySort()
+        StartApp()
+        clsXMLContactUser.Set_ContactUserGeneral("SORTFUNCTIONTYP", "1")
+        clsXMLContactUser.Write_ContactUserGeneral(clsXMLContactUser.SettingContactUserGeneral)
+        Dim objApp As clsAppContacts = StartApp(False)
+        EnterContact(objApp, True, "FirstName", "Ann", "LastName", "Smith")
+        EnterContact(objApp, True, "FirstName", "Bob", "LastName", "Jones")
+        Click(objApp, objApp.MenuNBFirstRec)
+        EnterContact(objApp, False, "LastName", "Zorro")
+        Assert.Equal("Bob Zorro", objApp.txtDisplay.Text)
+        Click(objApp, objApp.MenuNBPrevRec)
+        Assert.Equal("Ann Smith", objApp.txtDisplay.Text)
     End Sub
 
     <Fact>

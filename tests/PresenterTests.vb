@@ -131,7 +131,6 @@ Public Class PresenterTests
         m_objPresenter.Navigate("first")
         m_objPresenter.PutContactField("LastName", "Zorro", False)
         m_objPresenter.UpdateContactMySort(False, True, False)
-        Assert.Equal("Zorro Dan", m_strBraille)
         Assert.Equal("Zorro, Dan", TheContact.FileAs)
         Assert.Equal({"Jones Bob", "Smith Ann", "Smythe Cid", "Zorro Dan"}, Lines())
     End Sub

@@ -21,10 +21,16 @@ Public Class SettingsTests
         clsContactSettings.SetAndWriteActiveSettingsDisplayMasterMaskProfile(2)
         clsContactSettings.SetAndWriteActiveSettingsEditMaskProfile(3)
         clsContactSettings.ActiveSetting_SortFieldSelected = "[Birthday]"
+        StartApp(False)
         Dim objApp As clsAppContacts = StartApp(False)
+        Assert.Equal(7, clsContactSettings.GetMaskProfilesCount)
         Assert.Equal({"2", "0", "3"}, {clsContactSettings.ActiveSetting_DisplayMasterMaskProfilePosition, clsContactSettings.ActiveSetting_DisplayDetailMaskProfilePosition, clsContactSettings.ActiveSetting_EditMaskProfilePosition})
         Assert.Equal(clsContactSettings.GetMaskProfile(3).strMaskProfileFields, clsContactSettings.ActiveSetting_EditMaskProfileFields)
         Assert.Equal("[Birthday]", objApp.txtSortType.Text)
+        clsContactSettings.SetAndWriteActiveSettingsDisplayMasterMaskProfile(6)
+        Dim objOutput As StringWriter = CaptureOutput()
+        Click(objApp, objApp.MenuDisplayMasterMaskNext)
+        Assert.Contains("beep: Alert", objOutput.ToString)
     End Sub
 
     <Fact>
@@ -69,12 +75,31 @@ Public Class SettingsTests
         Assert.Equal({"0", "0", "0"}, {clsContactSettings.ActiveSetting_DisplayMasterMaskProfilePosition, clsContactSettings.ActiveSetting_DisplayDetailMaskProfilePosition, clsContactSettings.ActiveSetting_EditMaskProfilePosition})
     End Sub
 
-    <Fact>
-    Public Sub LogMarkerFileStartsTheLogOnTheStorageCard()
+    ''' <summary>The log of a start, a read of a damaged file and a close, at the marker file's level.</summary>
+    Private Shared Function LogOfARun(ByVal strMarker As String) As String
         NewFolders()
-        File.WriteAllText(Path.Combine(Pronto.Strings.Pathes.User, "Contacts_Log_Level_Basic.xml"), "")
-        StartApp(False)
-        Assert.True(File.Exists(Path.Combine(Pronto.Strings.Pathes.StorageCard, "Pronto_Contacts_Log.txt")))
+        File.WriteAllText(Path.Combine(Pronto.Strings.Pathes.User, strMarker), "")
+        File.WriteAllBytes(Path.Combine(Pronto.Strings.Pathes.StorageCard, "Pronto_Contacts.bin"), {&HFF, &HFF, &HFF})
+        Dim objApp As clsAppContacts = StartApp(False)
+        Click(objApp, objApp.MenuReadContactDataInXMLFile)
+        OpenForm(Of frmWriteContactDataInXMLFile)().BT_OK.PerformClick()
+        Pump(objApp)
+        AnswerMsgBox(objApp, "No")
+        AnswerMsgBox(objApp, "No")
+        objApp.Close()
+        Return File.ReadAllText(Path.Combine(Pronto.Strings.Pathes.StorageCard, "Pronto_Contacts_Log.txt"))
+    End Function
+
+    <Fact>
+    Public Sub LogMarkerFileLogsFailuresAndCommandsByLevel()
+        Dim strLog As String = LogOfARun("Contacts_Log_Level_Basic.xml")
+        Assert.StartsWith("************************** Log Start", strLog)
+        Assert.Single(strLog.Split({vbLf}, StringSplitOptions.None), Function(l) l.Contains("***DataRecords_Read_Bin"))
+        Assert.Matches("On End \*+\s+\S+Memory usable = [1-9]\d* KB physical = [1-9]", strLog)
+        Assert.DoesNotContain("MakeReadContactDataFromFile", strLog)
+        strLog = LogOfARun("Contacts_Log_Level_CaseExt.xml")
+        Assert.Contains("***MenuReadContactDataInXMLFile###", strLog)
+        Assert.Contains("***MakeReadContactDataFromFile###", strLog)
     End Sub
 
 End Class

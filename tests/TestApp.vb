@@ -18,6 +18,7 @@ Friend Module TestApp
             objForm.Dispose()
         Next
         If boNewFolders Then NewFolders()
+        clsContactSettings.intWriteLog = 0
         Reset_LocalisedFieldName()
         Dim objApp As New clsAppContacts
         objApp.Show()

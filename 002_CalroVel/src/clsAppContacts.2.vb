@@ -127,8 +127,9 @@ Partial Public Class clsAppContacts
             End If
 
         Catch ex As Exception
-
+            clsContactSettings.objclsLog.WriteLog("On_Suspending " & ex.Message)
         End Try
+        clsContactSettings.objclsLog.EndLog()
 
     End Sub
 

@@ -41,6 +41,7 @@ Partial Public Class clsAppContacts
             FormReader = New Pronto.FormReader(Me, False)
             FormReader.LocalizeControls("CONTACT.XML", Nothing)
             FormReader.LocalizeStrings(Strings, "CONTACT.XML", "")
+            MyCaption = Me.Text
 
             Try
 
@@ -352,6 +353,7 @@ Partial Public Class clsAppContacts
             End If
 
         Catch ex As Exception
+            clsContactSettings.objclsLog.WriteLog("MakeDelContact " & ex.Message)
 
         End Try
 

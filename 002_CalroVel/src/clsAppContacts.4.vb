@@ -130,6 +130,7 @@ Partial Public Class clsAppContacts
         Select Case clsXMLContactUser.Get_ContactUserSelected("SORTFUNCTIONTYP")
                 Case "1"
                     ContactPresenter.UpdateContactMySort(boFileAsChanged, boLastNameOrFirstNameOrCompanyChanged, boNewContact)
+                    AddCommand("ItemChangedAfterUpdateOrInsert")
                 Case Else
                     ContactPresenter.UpdateContact(boFileAsChanged, boLastNameOrFirstNameOrCompanyChanged)
             End Select

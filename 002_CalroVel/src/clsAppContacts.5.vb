@@ -568,6 +568,8 @@ Partial Public Class clsAppContacts
 
         Dim boInfo As Boolean
 
+        If clsContactSettings.intWriteLog >= 2 Then clsContactSettings.objclsLog.WriteLog(Cmd & If(clsContactSettings.intWriteLog >= 3, " " & clsContactSettings.objclsLog.LogMemory(), ""))
+
         Select Case Cmd
 
             Case "MenuDetails"

@@ -368,7 +368,11 @@ Partial Public Class clsAppContacts
             PrepareLines()
         End Sub
 
-        ''' <summary>Like UpdateContact, but moves only the changed contact to its place in the sorted list.</summary>
+        ''' <summary>
+        ''' Like UpdateContact, but only moves the changed contact to its place in the sorted list,
+        ''' its position with it (the edit dialog's SetCurrentContact reads it next);
+        ''' PrepareLinesAfterUpdateOrInsert then finds and presents it.
+        ''' </summary>
         Public Sub UpdateContactMySort(ByVal boFileAsChanged As Boolean, ByVal boLastNameOrFirstNameOrCompanyChanged As Boolean, ByVal boNewContact As Boolean)
             RenewFileAs(boFileAsChanged, boLastNameOrFirstNameOrCompanyChanged)
             If IsTheContactNothing() Then Exit Sub
@@ -381,8 +385,6 @@ Partial Public Class clsAppContacts
             End While
             lstIDs.Insert(intPosition, intItemID)
             TheclsContactHelper.DBIndex = intPosition + 1
-            NoneFound = False
-            PresentCurrentData()
         End Sub
 
         Private Sub RemoveCurrentContact()

@@ -28,8 +28,9 @@ Public Class clsContactSettings
         Public DisplayAndEditMaskParting As Integer = 1
     End Class
 
+    ''' <summary>Starts without profiles, so that a settings file read back holds only its own.</summary>
     Public Class clsSettingsData
-        Public MaskProfiles As List(Of clsMaskProfile) = clsXMLContactDef.StandardMaskProfiles()
+        Public MaskProfiles As New List(Of clsMaskProfile)
         Public DisplayMasterMaskProfilePosition As String = "0"
         Public DisplayDetailMaskProfilePosition As String = "0"
         Public EditMaskProfilePosition As String = "0"
@@ -39,7 +40,7 @@ Public Class clsContactSettings
         Public Favorites As New clsFavoriteMaskSettings
     End Class
 
-    Private Shared m_Settings As New clsSettingsData
+    Private Shared m_Settings As clsSettingsData = StandardSettings()
 
     Public Shared intWriteLog As Integer = 0
     Public Shared objclsLog As New clsLogContacts
@@ -47,12 +48,18 @@ Public Class clsContactSettings
     ''' <summary>Loads the settings; with none saved (or a damaged file) the standard ones.</summary>
     Public Shared Sub Init_ContactMaskProfiles(ByVal objFormReader As Pronto.FormReader)
         m_Settings = clsXMLContactUser.ReadSettingsFile(Of clsSettingsData)(C_FILENAME_SETTINGS)
-        If m_Settings Is Nothing OrElse m_Settings.MaskProfiles.Count = 0 Then m_Settings = New clsSettingsData
+        If m_Settings Is Nothing OrElse m_Settings.MaskProfiles.Count = 0 Then m_Settings = StandardSettings()
     End Sub
+
+    Private Shared Function StandardSettings() As clsSettingsData
+        Dim objSettings As New clsSettingsData
+        objSettings.MaskProfiles = clsXMLContactDef.StandardMaskProfiles()
+        Return objSettings
+    End Function
 
     ''' <summary>Puts the standard settings of clsXMLContactDef in place and saves them.</summary>
     Public Shared Sub SetAndWriteStandardSettings()
-        m_Settings = New clsSettingsData
+        m_Settings = StandardSettings()
         Write()
     End Sub
 

@@ -25,6 +25,7 @@ Public Class clsDataRecordsStoreManager
             objStreamReader.Close()
             Return (True)
         Catch exp As Exception
+            clsContactSettings.objclsLog.WriteLog("DataRecords_Read_XML " & Filename & " " & exp.Message)
             Return (False)
         End Try
     End Function
@@ -42,6 +43,7 @@ Public Class clsDataRecordsStoreManager
             writer.Close()
             Return (True)
         Catch exp As Exception
+            clsContactSettings.objclsLog.WriteLog("DataRecords_Write_XML " & Filename & " " & exp.Message)
             Return (False)
         End Try
     End Function
@@ -61,11 +63,13 @@ Public Class clsDataRecordsStoreManager
             Try
                 ser.Serialize(myFileInfo, objclsContactsAll.m_aryLiContactsAll)
             Catch ex As Exception
+                clsContactSettings.objclsLog.WriteLog("DataRecords_Write_Bin " & Filename & " " & ex.Message)
                 lboolSuccess = False
             End Try
             myFileInfo.Close()
             Return (lboolSuccess)
         Catch exp As Exception
+            clsContactSettings.objclsLog.WriteLog("DataRecords_Write_Bin " & Filename & " " & exp.Message)
             Return (False)
         End Try
     End Function
@@ -83,11 +87,13 @@ Public Class clsDataRecordsStoreManager
             Try
                 ser.Deserialize(myFileInfo, objclsContactsAll.m_aryLiContactsAll, objType)
             Catch ex As Exception
+                clsContactSettings.objclsLog.WriteLog("DataRecords_Read_Bin " & Filename & " " & ex.Message)
                 lboolSuccess = False
             End Try
             myFileInfo.Close()
             Return (lboolSuccess)
         Catch exp As Exception
+            clsContactSettings.objclsLog.WriteLog("DataRecords_Read_Bin " & Filename & " " & exp.Message)
             Return (False)
         End Try
     End Function

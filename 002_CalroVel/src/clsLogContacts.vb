@@ -48,7 +48,7 @@ Public Class clsLogContacts
         m_GetLastErrorDllOld = 0
     End Sub
 
-    Private Sub EndLog()
+    Public Sub EndLog()
         Try
             ' Does nothing when StartLog never opened a writer.
             If Not StreamWriterLog Is Nothing Then
@@ -61,6 +61,7 @@ Public Class clsLogContacts
                 StreamWriterLog.WriteLine("****************************************************************")
                 StreamWriterLog.Flush()
                 StreamWriterLog.Close()
+                StreamWriterLog = Nothing
             End If
         Catch ex As Exception
         End Try
