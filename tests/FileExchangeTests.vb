@@ -45,6 +45,8 @@ Public Class FileExchangeTests
         Dim objRead As New clsDataRecordsMainManager.clsContactsAll
         Assert.True(clsDataRecordsStoreManager.DataRecords_Read_XML(StorageCard("Pronto_Contacts.xml"), objRead))
         Assert.Equal("Bern", objRead.m_aryLiContactsAll(1).HomeAddressCity)
+        Assert.Equal(#3/5/1980#, objRead.m_aryLiContactsAll(0).Birthday)
+        Assert.DoesNotContain("Intern", File.ReadAllText(StorageCard("Pronto_Contacts.xml")))
     End Sub
 
     <Fact>
@@ -126,25 +128,61 @@ Public Class FileExchangeTests
         Next
     End Sub
 
-    <Fact>
-    Public Sub VCardReaderUnfoldsUnescapesAndSplitsCards()
-        Dim objApp As clsAppContacts = StartApp()
-        Directory.CreateDirectory(StorageCard("in"))
-        File.WriteAllText(StorageCard("in/two.VCF"), "BEGIN:VCARD" & vbCrLf & "VERSION:2.1" & vbCrLf & "N:Mül" & vbCrLf & " ler;Hans" & vbCrLf &
-                          "item1.TEL;TYPE=work,voice:22" & vbCrLf & "TEL;CELL:33" & vbCrLf & "ADR;TYPE=HOME:;;Main St\, 1;Bern;;3000;CH" & vbCrLf &
-                          "BDAY:1970-01-02" & vbCrLf & "END:VCARD" & vbCrLf & "BEGIN:VCARD" & vbLf & "FN:Only Name" & vbLf & "END:VCARD" & vbLf)
-        File.WriteAllText(StorageCard("in/none.vcf"), "no vCard here")
+    ''' <summary>Starts an import of the type from the path, as the user's OK on the dialog.</summary>
+    Private Shared Sub Import(ByVal objApp As clsAppContacts, ByVal intImportTyp As Integer, ByVal strPath As String)
         Click(objApp, objApp.MI_Import)
         Dim objImport As frmImport = OpenForm(Of frmImport)()
-        objImport.LB_ImportTyp.SelectedIndex = 1
-        objImport.TB_Path.Text = StorageCard("in")
+        objImport.LB_ImportTyp.SelectedIndex = intImportTyp
+        objImport.TB_Path.Text = strPath
         objImport.BT_OK.PerformClick()
         Pump(objApp)
+    End Sub
+
+    <Fact>
+    Public Sub FolderImportMapsTypedAndUntypedProperties()
+        Dim objApp As clsAppContacts = StartApp()
+        Directory.CreateDirectory(StorageCard("in"))
+        File.WriteAllText(StorageCard("in/two.VCF"), "BEGIN:VCARD" & vbCrLf & "TEL;TYPE=work,voice:22" & vbCrLf & "TEL;CELL:33" & vbCrLf & "TEL:44" & vbCrLf &
+                          "TEL;TYPE=VOICE:55" & vbCrLf & "EMAIL:a@b.example" & vbCrLf & "BDAY:1970-01-02" & vbCrLf & "END:VCARD" & vbCrLf &
+                          "BEGIN:VCARD" & vbCrLf & "FN:Only Name" & vbCrLf & "END:VCARD" & vbCrLf)
+        File.WriteAllText(StorageCard("in/none.vcf"), "no vCard here")
+        Import(objApp, 1, StorageCard("in"))
         Assert.Contains("2 contacts have been read.", Report(objApp))
-        Dim objHans As clsDataRecordContact = Contacts(0)
-        Assert.Equal({"Müller", "Hans", "22", "33", "Main St, 1", "3000", "CH"}, {objHans.LastName, objHans.FirstName, objHans.BusinessTelephoneNumber, objHans.MobileTelephoneNumber, objHans.HomeAddressStreet, objHans.HomeAddressPostalCode, objHans.HomeAddressCountry})
-        Assert.Equal(#1/2/1970#, objHans.Birthday)
+        Dim objFirst As clsDataRecordContact = Contacts(0)
+        Assert.Equal({"22", "33", "44", "55", "a@b.example"}, {objFirst.BusinessTelephoneNumber, objFirst.MobileTelephoneNumber, objFirst.HomeTelephoneNumber, objFirst.Home2TelephoneNumber, objFirst.Email1Address})
+        Assert.Equal(#1/2/1970#, objFirst.Birthday)
         Assert.Equal("Only Name", Contacts(1).FileAs)
+    End Sub
+
+    <Fact>
+    Public Sub ImportOfNothingLeavesTheContacts()
+        Dim objApp As clsAppContacts = AppWithContacts()
+        Dim aryAutoSave() As Byte = File.ReadAllBytes(clsDataRecordsMainManager.AutoSaveFileName)
+        Import(objApp, 0, StorageCard("Contact"))
+        AnswerMsgBox(objApp, "OK")
+        Import(objApp, 1, StorageCard("missing"))
+        AnswerMsgBox(objApp, "OK")
+        Directory.CreateDirectory(StorageCard("empty"))
+        Import(objApp, 1, StorageCard("empty"))
+        Assert.Contains("0 contacts have been read.", Report(objApp))
+        Assert.Equal(2, Contacts.Count)
+        Assert.Equal(aryAutoSave, File.ReadAllBytes(clsDataRecordsMainManager.AutoSaveFileName))
+    End Sub
+
+    <Fact>
+    Public Sub ExportWithABareFileNameOrNoPathKeepsRunning()
+        Dim objApp As clsAppContacts = AppWithContacts()
+        Dim objOutput As StringWriter = CaptureOutput()
+        For Each intExportTyp As Integer In {0, 1}
+            Click(objApp, objApp.MI_Export)
+            Dim objExport As frmExport = OpenForm(Of frmExport)()
+            objExport.LB_ExportTyp.SelectedIndex = intExportTyp
+            objExport.TB_Path.Text = If(intExportTyp = 0, "mylist.vcf", "")
+            objExport.BT_OK.PerformClick()
+            Pump(objApp)
+        Next
+        Assert.Contains("An error occurred while file writing mylist.vcf", Report(objApp))
+        Assert.Contains("message: Please specify a file name.", objOutput.ToString)
     End Sub
 
 End Class

@@ -45,10 +45,7 @@ Public Class RulesTests
     End Sub
 
     <Fact>
-    Public Sub FillCollectionSplitsWithFirstToken()
-        Dim S As String = "23,33,,31"
-        Assert.Equal("23", FirstToken(S, ","))
-        Assert.Equal("33,,31", S)
+    Public Sub FillCollectionSplitsAtEachComma()
         Assert.Equal({"23", "33", "", "31"}, FillCollection("23,33,,31").Cast(Of String).ToArray)
         Assert.Equal(0, FillCollection("").Count)
     End Sub

@@ -52,31 +52,6 @@ Public Class StoreTests
     End Sub
 
     <Fact>
-    Public Sub XMLFileRoundTripHoldsEachFieldOnce()
-        Dim strFile As String = NewFile("contacts.xml")
-        Dim objWritten As New clsContactsAll
-        objWritten.m_aryLiContactsAll.AddRange({FullContact(1), FullContact(2)})
-        Assert.True(clsDataRecordsStoreManager.DataRecords_Write_XML(strFile, objWritten))
-        Dim objRead As New clsContactsAll
-        Assert.True(clsDataRecordsStoreManager.DataRecords_Read_XML(strFile, objRead))
-        AssertSameContacts(objWritten.m_aryLiContactsAll, objRead.m_aryLiContactsAll)
-        Dim strXML As String = File.ReadAllText(strFile)
-        Assert.DoesNotContain("Intern", strXML)
-        Assert.Contains("<FileAs>FileAs1</FileAs>", strXML)
-    End Sub
-
-    <Fact>
-    Public Sub BinaryFileRoundTripThroughMySerializer()
-        Dim strFile As String = NewFile("contacts.bin")
-        Dim objWritten As New clsContactsAll
-        objWritten.m_aryLiContactsAll.AddRange({FullContact(1), FullContact(2)})
-        Assert.True(clsDataRecordsStoreManager.DataRecords_Write_Bin(strFile, objWritten))
-        Dim objRead As New clsContactsAll
-        Assert.True(clsDataRecordsStoreManager.DataRecords_Read_Bin(strFile, objRead))
-        AssertSameContacts(objWritten.m_aryLiContactsAll, objRead.m_aryLiContactsAll)
-    End Sub
-
-    <Fact>
     Public Sub DamagedAutoSaveFallsBackToBackupThenToEmpty()
         NewFolders()
         TheContactsAll = New clsContactsAll

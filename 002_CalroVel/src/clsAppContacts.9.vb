@@ -249,7 +249,7 @@ Partial Public Class clsAppContacts
             End Try
         Next
         Dim intCount As Integer = m_objContactsRead.m_aryLiContactsAll.Count
-        TakeReadContacts(m_ImportOrExportContactDataInFileOrFolder_Delete)
+        If intCount > 0 Then TakeReadContacts(m_ImportOrExportContactDataInFileOrFolder_Delete)
         ShowReport(Dollar(Strings.MsgBoxRead_CountContacts, intCount))
     End Sub
 
@@ -278,8 +278,14 @@ Partial Public Class clsAppContacts
     Private Sub DoExportVCardFileWithOneOrManyVCards()
         Dim strFile As String = m_ImportOrExportContactDataInFileOrFolder_FileNameAndPath
         Dim lstContacts As List(Of clsDataRecordContact) = ContactPresenter.SelectedContacts(m_ImportOrExportContactDataInFileOrFolder_ContactSelectionTyp)
-        Directory.CreateDirectory(Path.GetDirectoryName(strFile))
-        ReportWritten(WriteVCardFile(strFile, lstContacts), strFile, lstContacts.Count, Strings.MsgBoxFile_Written)
+        Dim boWritten As Boolean
+        Try
+            Directory.CreateDirectory(Path.GetDirectoryName(strFile))
+            boWritten = WriteVCardFile(strFile, lstContacts)
+        Catch ex As Exception
+            clsContactSettings.objclsLog.WriteLog("DoExportVCardFileWithOneOrManyVCards " & strFile & " " & ex.Message)
+        End Try
+        ReportWritten(boWritten, strFile, lstContacts.Count, Strings.MsgBoxFile_Written)
     End Sub
 
     ''' <summary>One vCard file per contact, named by its ItemID and file-as text.</summary>
@@ -287,13 +293,18 @@ Partial Public Class clsAppContacts
         Dim strFolder As String = m_ImportOrExportContactDataInFileOrFolder_FileNameAndPath
         Dim lstContacts As List(Of clsDataRecordContact) = ContactPresenter.SelectedContacts(m_ImportOrExportContactDataInFileOrFolder_ContactSelectionTyp)
         Dim boWritten As Boolean = True
-        Directory.CreateDirectory(strFolder)
-        For Each objContact As clsDataRecordContact In lstContacts
-            Dim strName As String = objContact.ItemID & "_" & String.Join("_", If(objContact.FileAs, "").Split(Path.GetInvalidFileNameChars))
-            Dim lstContact As New List(Of clsDataRecordContact)
-            lstContact.Add(objContact)
-            boWritten = boWritten And WriteVCardFile(Path.Combine(strFolder, strName & clsContactDefines.C_FILENAME_TYP_VCF), lstContact)
-        Next
+        Try
+            Directory.CreateDirectory(strFolder)
+            For Each objContact As clsDataRecordContact In lstContacts
+                Dim strName As String = objContact.ItemID & "_" & String.Join("_", If(objContact.FileAs, "").Split(Path.GetInvalidFileNameChars))
+                Dim lstContact As New List(Of clsDataRecordContact)
+                lstContact.Add(objContact)
+                boWritten = boWritten And WriteVCardFile(Path.Combine(strFolder, strName & clsContactDefines.C_FILENAME_TYP_VCF), lstContact)
+            Next
+        Catch ex As Exception
+            clsContactSettings.objclsLog.WriteLog("DoExportAllVCardFilesInFolder " & strFolder & " " & ex.Message)
+            boWritten = False
+        End Try
         ReportWritten(boWritten, strFolder, lstContacts.Count, Strings.MsgBoxFolder_Written)
     End Sub
 

@@ -9,6 +9,18 @@ Imports Pronto.StandardDialogs
 Public Class frmExport
     Inherits System.Windows.Forms.Form
 
+    Private Class frmExport_Strings
+        Public Msg_FileNameMissing As String = "Please specify a file name."
+        Public txt_ExportTyp_VCardFileWithOneOrManyVCards As String = "one vCard file"
+        Public txt_ExportTyp_AllVCardFilesInFolder As String = "a vCard file per contact in a folder"
+        Public txt_ExportTyp_CSVFile As String = "a CSV file"
+        Public txt_ContactSelection_All As String = "all contacts"
+        Public txt_ContactSelection_AllFiltered As String = "filtered contacts"
+        Public txt_ContactSelection_Current As String = "current contact"
+    End Class
+
+    Private objfrmExport_Strings As frmExport_Strings
+
     Private WithEvents FormReader As FormReader
     Private WithEvents objfrmSelectFolder As SelectFolderDlg
 
@@ -25,14 +37,21 @@ Public Class frmExport
     Private Sub MyNew()
         Try
             Me.FormReader = New FormReader(Me, False)
+            objfrmExport_Strings = New frmExport_Strings
             With FormReader
                 .LocalizeControls("CONTACT.XML", Nothing)
                 .SetDefaultButton(BT_OK)
                 .SetCancelButton(BT_Cancel)
+                .LocalizeStrings(objfrmExport_Strings, "CONTACT.XML", "")
             End With
             objfrmSelectFolder = New SelectFolderDlg
-            LB_ExportTyp.Items.AddRange({"one vCard file", "a vCard file per contact in a folder", "a CSV file"})
-            LB_ContactSelection.Items.AddRange({"all contacts", "filtered contacts", "current contact"})
+            ' In the order of clsContactDefines.enImportExportTyp and of m_aryContactSelectionTyp.
+            LB_ExportTyp.Items.Add(objfrmExport_Strings.txt_ExportTyp_VCardFileWithOneOrManyVCards)
+            LB_ExportTyp.Items.Add(objfrmExport_Strings.txt_ExportTyp_AllVCardFilesInFolder)
+            LB_ExportTyp.Items.Add(objfrmExport_Strings.txt_ExportTyp_CSVFile)
+            LB_ContactSelection.Items.Add(objfrmExport_Strings.txt_ContactSelection_All)
+            LB_ContactSelection.Items.Add(objfrmExport_Strings.txt_ContactSelection_AllFiltered)
+            LB_ContactSelection.Items.Add(objfrmExport_Strings.txt_ContactSelection_Current)
         Catch ex As Exception
         End Try
     End Sub
@@ -54,6 +73,10 @@ Public Class frmExport
     Private Sub DoCommand(ByVal Cmd As String)
         Select Case Cmd
             Case "BT_OK"
+                If TB_Path.Text.Trim.Length = 0 Then
+                    MsgBox.Show(objfrmExport_Strings.Msg_FileNameMissing, MsgBox.enButtons.OK_Only, MsgBox.enDefaultBt.Button2, AddressOf InfoFileNameMissing_done)
+                    Exit Sub
+                End If
                 RaiseEvent Done(DialogResult.OK, CType(LB_ExportTyp.SelectedIndex, clsContactDefines.enImportExportTyp), m_aryContactSelectionTyp(LB_ContactSelection.SelectedIndex), TB_Path.Text)
                 Me.Hide()
             Case "BT_Cancel"
@@ -66,6 +89,10 @@ Public Class frmExport
 
     Private Sub Button_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BT_OK.Click, BT_Cancel.Click, BT_Browse.Click
         DoCommand(CType(sender, Control).Name)
+    End Sub
+
+    Private Sub InfoFileNameMissing_done(ByVal result As DialogResult)
+        TB_Path.Focus()
     End Sub
 
     Private Sub SelectFolder_done(ByVal result As DialogResult, ByVal fullname As String) Handles objfrmSelectFolder.done

@@ -9,6 +9,15 @@ Imports Pronto.StandardDialogs
 Public Class frmImport
     Inherits System.Windows.Forms.Form
 
+    Private Class frmImport_Strings
+        Public Msg_FileExistNot As String = "The specified file does not exist!"
+        Public Msg_FolderExistNot As String = "The specified folder does not exist!"
+        Public txt_ImportTyp_VCardFileWithOneOrManyVCards As String = "one vCard file with one or many vCards"
+        Public txt_ImportTyp_AllVCardFilesInFolder As String = "all vCard files of a folder"
+    End Class
+
+    Private objfrmImport_Strings As frmImport_Strings
+
     Private WithEvents FormReader As FormReader
     Private WithEvents objfrmSelectFolder As SelectFolderDlg
     Private WithEvents objfrmOpenFileDlg As OpenFileDlg
@@ -24,14 +33,17 @@ Public Class frmImport
     Private Sub MyNew()
         Try
             Me.FormReader = New FormReader(Me, False)
+            objfrmImport_Strings = New frmImport_Strings
             With FormReader
                 .LocalizeControls("CONTACT.XML", Nothing)
                 .SetDefaultButton(BT_OK)
                 .SetCancelButton(BT_Cancel)
+                .LocalizeStrings(objfrmImport_Strings, "CONTACT.XML", "")
             End With
             objfrmSelectFolder = New SelectFolderDlg
             objfrmOpenFileDlg = New OpenFileDlg
-            LB_ImportTyp.Items.AddRange({"one vCard file with one or many vCards", "all vCard files of a folder"})
+            LB_ImportTyp.Items.Add(objfrmImport_Strings.txt_ImportTyp_VCardFileWithOneOrManyVCards)
+            LB_ImportTyp.Items.Add(objfrmImport_Strings.txt_ImportTyp_AllVCardFilesInFolder)
         Catch ex As Exception
         End Try
     End Sub
@@ -46,6 +58,12 @@ Public Class frmImport
     Private Sub DoCommand(ByVal Cmd As String)
         Select Case Cmd
             Case "BT_OK"
+                ' The file for one vCard file, the folder for a folder must exist.
+                Dim boFolder As Boolean = LB_ImportTyp.SelectedIndex = clsContactDefines.enImportExportTyp.ImportExportTyp_AllVCardFilesInFolder
+                If (boFolder AndAlso Not Directory.Exists(TB_Path.Text)) OrElse (Not boFolder AndAlso Not File.Exists(TB_Path.Text)) Then
+                    MsgBox.Show(If(boFolder, objfrmImport_Strings.Msg_FolderExistNot, objfrmImport_Strings.Msg_FileExistNot), MsgBox.enButtons.OK_Only, MsgBox.enDefaultBt.Button2, AddressOf InfoPathExistNot_done)
+                    Exit Sub
+                End If
                 RaiseEvent Done(DialogResult.OK, CType(LB_ImportTyp.SelectedIndex, clsContactDefines.enImportExportTyp), TB_Path.Text, CB_Replace.Checked)
                 Me.Hide()
             Case "BT_Cancel"
@@ -64,6 +82,10 @@ Public Class frmImport
 
     Private Sub Button_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BT_OK.Click, BT_Cancel.Click, BT_Browse.Click
         DoCommand(CType(sender, Control).Name)
+    End Sub
+
+    Private Sub InfoPathExistNot_done(ByVal result As DialogResult)
+        TB_Path.Focus()
     End Sub
 
     Private Sub SelectFolder_done(ByVal result As DialogResult, ByVal fullname As String) Handles objfrmSelectFolder.done

@@ -6,6 +6,14 @@ Imports Pronto
 Public Class frmSelectMask
     Inherits System.Windows.Forms.Form
 
+    Private Class frmSelectMask_Strings
+        Public txt_Parting_EachMaskOnItsOwn As String = "each mask on its own"
+        Public txt_Parting_DetailMaskFollows As String = "detail mask follows master mask"
+        Public txt_Parting_DetailAndEditMaskFollow As String = "detail and edit mask follow master mask"
+    End Class
+
+    Private objfrmSelectMask_Strings As frmSelectMask_Strings
+
     Private WithEvents FormReader As Pronto.FormReader
 
     Public Event frmSelectMask_Done(ByVal result As DialogResult, ByVal strDisplayMaskFields As String, ByVal strEditMaskFields As String, ByVal boReSort As Boolean)
@@ -18,12 +26,17 @@ Public Class frmSelectMask
 
     Private Sub MyNew()
         Me.FormReader = New FormReader(Me, False)
+        objfrmSelectMask_Strings = New frmSelectMask_Strings
         With Me.FormReader
             .LocalizeControls("CONTACT.XML", Nothing)
             .SetDefaultButton(Me.BT_OK)
             .SetCancelButton(Me.BT_Cancel)
+            .LocalizeStrings(objfrmSelectMask_Strings, "CONTACT.XML", "")
         End With
-        CB_Parting.Items.AddRange({"each mask on its own", "detail mask follows master mask", "detail and edit mask follow master mask"})
+        ' In the order of clsContactSettings.ActiveSetting_DisplayAndEditMaskParting's values.
+        CB_Parting.Items.Add(objfrmSelectMask_Strings.txt_Parting_EachMaskOnItsOwn)
+        CB_Parting.Items.Add(objfrmSelectMask_Strings.txt_Parting_DetailMaskFollows)
+        CB_Parting.Items.Add(objfrmSelectMask_Strings.txt_Parting_DetailAndEditMaskFollow)
     End Sub
 
     ''' <summary>Fills the lists with the profile names and preselects the active settings.</summary>

@@ -7,6 +7,13 @@ Imports Pronto
 Public Class frmSelectType
     Inherits System.Windows.Forms.Form
 
+    Private Class frmSelectType_Strings
+        Public txt_BrailleFieldMode_NamesAndValues As String = "field names and values"
+        Public txt_BrailleFieldMode_ValuesOnly As String = "values only"
+    End Class
+
+    Private objfrmSelectType_Strings As frmSelectType_Strings
+
     Private WithEvents FormReader As Pronto.FormReader
     Private WithEvents objfrmSetTypeName As frmSetTypeName
     Private m_strSection As String
@@ -25,12 +32,16 @@ Public Class frmSelectType
 
     Private Sub MyNew()
         Me.FormReader = New FormReader(Me, False)
+        objfrmSelectType_Strings = New frmSelectType_Strings
         With Me.FormReader
             .LocalizeControls("CONTACT.XML", Nothing)
             .SetDefaultButton(Me.BT_OK)
             .SetCancelButton(Me.BT_Cancel)
+            .LocalizeStrings(objfrmSelectType_Strings, "CONTACT.XML", "")
         End With
-        CB_BrailleFieldMode.Items.AddRange({"field names and values", "values only"})
+        ' In the order of BRFieldModes.
+        CB_BrailleFieldMode.Items.Add(objfrmSelectType_Strings.txt_BrailleFieldMode_NamesAndValues)
+        CB_BrailleFieldMode.Items.Add(objfrmSelectType_Strings.txt_BrailleFieldMode_ValuesOnly)
         CB_BrailleFieldMode.Visible = m_strSection <> clsContactGlobal.C_XMLCONTACTSETTING_SECTION_EDITTYP
     End Sub
 
