@@ -131,6 +131,7 @@ Public Class MainWindowTests
         Click(objApp, objApp.MenuNBFirstRec)
         EnterContact(objApp, False, "LastName", "Zorro")
         Assert.Equal("Bob Zorro", objApp.txtDisplay.Text)
+        Assert.Equal("Zorro, Bob", clsDataRecordsMainManager.TheContact.FileAs)
         Click(objApp, objApp.MenuNBPrevRec)
         Assert.Equal("Ann Smith", objApp.txtDisplay.Text)
     End Sub

@@ -125,14 +125,6 @@ Public Class PresenterTests
         m_objPresenter.SortField = "[Birthday]"
         m_objPresenter.PrepareLines()
         Assert.Equal({"Smythe Cid", "Smith Ann"}, Lines().Take(2))
-        clsXMLContactUser.Set_ContactUserGeneral("SORTFUNCTIONTYP", "1")
-        m_objPresenter.SortField = "[LastName]"
-        m_objPresenter.PrepareLines()
-        m_objPresenter.Navigate("first")
-        m_objPresenter.PutContactField("LastName", "Zorro", False)
-        m_objPresenter.UpdateContactMySort(False, True, False)
-        Assert.Equal("Zorro, Dan", TheContact.FileAs)
-        Assert.Equal({"Jones Bob", "Smith Ann", "Smythe Cid", "Zorro Dan"}, Lines())
     End Sub
 
     <Fact>
