@@ -232,7 +232,7 @@ Partial Public Class clsAppContacts
                 If Path.GetFileName(strFile).ToUpper Like clsContactDefines.C_VCARD_SEARCHPATTERN_FILE_EXT Then lstFiles.Add(strFile)
             Next
         Catch ex As Exception
-            clsContactSettings.objclsLog.WriteLog("DoImportAllVCardFilesInFolder " & ex.Message)
+            clsContactSettings.objclsLog.WriteLog("DoImportAllVCardFilesInFolder " & m_ImportOrExportContactDataInFileOrFolder_FileNameAndPath & " " & ex.Message)
         End Try
         ImportVCardFiles(lstFiles)
     End Sub
