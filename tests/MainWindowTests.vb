@@ -157,6 +157,7 @@ Public Class MainWindowTests
     <Fact>
     Public Sub EMailRequestGetsOneSeveralOrNoAddress()
         Dim objApp As clsAppContacts = AppWithContacts()
+        EnterContact(objApp, True, "FirstName", "Anna", "LastName", "Meier", "Email1Address", "a1@x.org", "Email2Address", "a2@x.org", "Email3Address", "a3@x.org")
         Dim objOutput As StringWriter = CaptureOutput()
         Assert.Equal(0, Connection.AppConnectionContactData.RequestContactData("CC", "", 1))
         Assert.False(objApp.MenuTransferEmailAddress.Enabled)
@@ -164,7 +165,12 @@ Public Class MainWindowTests
         Assert.True(objApp.MenuTransferEmailAddress.Enabled)
         Click(objApp, objApp.MenuTransferEmailAddress)
         Dim objSelect As frmSelectEmailAddress = OpenForm(Of frmSelectEmailAddress)()
-        objSelect.LB_EMailAdresses.SelectedIndex = 1
+        objSelect.LB_EMailAdresses.SelectedIndex = 2
+        objSelect.BT_OK.PerformClick()
+        Pump(objApp)
+        Connection.AppConnectionContactData.RequestContactData("CC", "", 0)
+        Click(objApp, objApp.MenuNBFirstRec)
+        Click(objApp, objApp.MenuTransferEmailAddress)
         objSelect.BT_OK.PerformClick()
         Pump(objApp)
         Connection.AppConnectionContactData.RequestContactData("", "", 0)
@@ -175,7 +181,7 @@ Public Class MainWindowTests
         Click(objApp, objApp.MenuTransferEmailAddress)
         AnswerMsgBox(objApp, "Yes")
         Assert.False(objApp.MenuTransferEmailAddress.Enabled)
-        Assert.Equal({"mail: CC bj@example.org Bob;Jones;", "mail: ERP ann@example.org Ann;Smith;", "mail: BCC  "},
+        Assert.Equal({"mail: CC a3@x.org Anna;Meier;", "mail: CC bob@example.org Bob;Jones;", "mail: ERP ann@example.org Ann;Smith;", "mail: BCC  "},
                      objOutput.ToString.Split({vbLf, vbCr}, StringSplitOptions.RemoveEmptyEntries).Where(Function(l) l.StartsWith("mail:")))
     End Sub
 

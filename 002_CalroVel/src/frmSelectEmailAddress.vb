@@ -47,8 +47,10 @@ Public Class frmSelectEmailAddress
     Private Sub FillFields()
         Me.List.UpDate(Me.EmailAddresses)
 
-        ' Clearing DataSource first makes the ListBox rebind and show the refreshed contents of
-        ' the same List object.
+        ' The form keeps one CurrencyManager for the same List object: Refresh brings its position
+        ' back into the refreshed contents, and clearing DataSource first makes the ListBox rebind
+        ' and show them.
+        CType(Me.BindingContext(Me.List), CurrencyManager).Refresh()
         Me.LB_EMailAdresses.DataSource = Nothing
         Me.LB_EMailAdresses.DataSource = Me.List
     End Sub
