@@ -11,6 +11,10 @@ Namespace Pronto
             Public C As Control
             Public BRLDescription As String = ""
             Public SPCDescription As String = ""
+
+            Public Sub New(ByVal TheControl As Control)
+                C = TheControl
+            End Sub
         End Class
 
         Public Class clsLocalisationData
@@ -30,8 +34,12 @@ Namespace Pronto
             m_Form = TheForm
             m_Form.KeyPreview = True
             AddHandler m_Form.KeyDown, AddressOf Form_KeyDown
-            If m_Form.Menu IsNot Nothing Then AddHandler m_Form.Menu.Collapse, Sub(s, e) RaiseEvent ON_MenuClosed(True)
+            If m_Form.Menu IsNot Nothing Then AddHandler m_Form.Menu.Collapse, AddressOf Menu_Collapse
             WatchFocus(m_Form)
+        End Sub
+
+        Private Sub Menu_Collapse(ByVal sender As Object, ByVal e As EventArgs)
+            RaiseEvent ON_MenuClosed(True)
         End Sub
 
         Private Sub WatchFocus(ByVal Parent As Control)
@@ -48,7 +56,7 @@ Namespace Pronto
         End Sub
 
         Private Sub Control_Enter(ByVal sender As Object, ByVal e As EventArgs)
-            Dim objControl As New clsControl With {.C = CType(sender, Control)}
+            Dim objControl As New clsControl(CType(sender, Control))
             RaiseEvent ON_NeedDescription(objControl)
             Dim S As String = objControl.C.Text
             Dim A As String = objControl.BRLDescription
@@ -58,7 +66,9 @@ Namespace Pronto
 
         Private Sub Form_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs)
             Dim Consumed As Boolean = False
-            RaiseEvent ON_DeviceKey(FocusedControl(), New Keyboard.clsDeviceKeys With {.DeviceKeyString = e.KeyCode.ToString}, Consumed)
+            Dim objKeys As New Keyboard.clsDeviceKeys
+            objKeys.DeviceKeyString = e.KeyCode.ToString
+            RaiseEvent ON_DeviceKey(FocusedControl(), objKeys, Consumed)
             If Consumed Then
                 e.Handled = True
                 e.SuppressKeyPress = True
@@ -66,7 +76,7 @@ Namespace Pronto
         End Sub
 
         Private Function FocusedControl() As clsControl
-            Return New clsControl With {.C = If(m_Form.ActiveControl, CType(m_Form, Control))}
+            Return New clsControl(If(m_Form.ActiveControl, CType(m_Form, Control)))
         End Function
 
         ''' <summary>True while a message box of the platform has the focus.</summary>

@@ -12,19 +12,23 @@ Namespace Pronto
         Public Event On_MenuItemClick(ByVal mi As MenuItem)
         Public Event On_Suspending()
 
-        ''' <summary>The items the app put into the platform's menu.</summary>
-        Public ReadOnly MenuItems As New List(Of MenuItem)
-
         Public Sub New(ByVal TheForm As Form)
-            AddHandler TheForm.FormClosed, Sub(s, e) RaiseEvent On_Suspending()
+            AddHandler TheForm.FormClosed, AddressOf Form_FormClosed
+        End Sub
+
+        Private Sub Form_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs)
+            RaiseEvent On_Suspending()
         End Sub
 
         Public Function AddMenuItem(ByVal Text As String, ByVal Section As MenuSection, ByVal Position As Integer) As MenuItem
             Dim mi As New MenuItem(Text)
-            AddHandler mi.Click, Sub(s, e) RaiseEvent On_MenuItemClick(mi)
-            MenuItems.Add(mi)
+            AddHandler mi.Click, AddressOf MenuItem_Click
             Return mi
         End Function
+
+        Private Sub MenuItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+            RaiseEvent On_MenuItemClick(CType(sender, MenuItem))
+        End Sub
 
     End Class
 

@@ -7,23 +7,26 @@ Namespace Pronto.StandardDialogs
     Public MustInherit Class DialogWindow
         Inherits Form
 
-        Protected ReadOnly ButtonPanel As New FlowLayoutPanel With {.Dock = DockStyle.Bottom, .Height = 34}
+        Protected ReadOnly ButtonPanel As New FlowLayoutPanel
 
         Protected Sub New(ByVal Caption As String, ByVal ParamArray Buttons() As String)
             Text = Caption
             Size = New Size(420, 260)
+            ButtonPanel.Dock = DockStyle.Bottom
+            ButtonPanel.Height = 34
             For Each strButton As String In Buttons
-                Dim bt As New Button With {.Text = strButton}
-                AddHandler bt.Click, Sub(s, e) Answer(CType(s, Button).Text)
+                Dim bt As New Button
+                bt.Text = strButton
+                AddHandler bt.Click, AddressOf Button_Click
                 ButtonPanel.Controls.Add(bt)
             Next
             Controls.Add(ButtonPanel)
             AcceptButton = CType(ButtonPanel.Controls(0), Button)
         End Sub
 
-        Private Sub Answer(ByVal ButtonText As String)
+        Private Sub Button_Click(ByVal sender As Object, ByVal e As EventArgs)
             Hide()
-            OnAnswer(ButtonText)
+            OnAnswer(CType(sender, Button).Text)
             Close()
         End Sub
 
@@ -50,7 +53,10 @@ Namespace Pronto.StandardDialogs
 
         Private Sub New(ByVal Text As String, ByVal Buttons As enButtons, ByVal DefaultButton As enDefaultBt, ByVal Done As MsgBoxDone)
             MyBase.New("", If(Buttons = enButtons.YesNo, {"Yes", "No"}, {"OK"}))
-            Controls.Add(New Label With {.Text = Text, .Dock = DockStyle.Fill})
+            Dim objLabel As New Label
+            objLabel.Text = Text
+            objLabel.Dock = DockStyle.Fill
+            Controls.Add(objLabel)
             If DefaultButton = enDefaultBt.Button2 AndAlso ButtonPanel.Controls.Count > 1 Then AcceptButton = CType(ButtonPanel.Controls(1), Button)
             m_Done = Done
         End Sub
@@ -73,10 +79,11 @@ Namespace Pronto.StandardDialogs
 
         Public Event done(ByVal result As DialogResult, ByVal fullname As String)
 
-        Private ReadOnly txtFolder As New System.Windows.Forms.TextBox With {.Dock = DockStyle.Top}
+        Private ReadOnly txtFolder As New System.Windows.Forms.TextBox
 
         Public Sub New()
             MyBase.New("folder", "OK", "Cancel")
+            txtFolder.Dock = DockStyle.Top
             Controls.Add(txtFolder)
         End Sub
 
@@ -111,10 +118,11 @@ Namespace Pronto.StandardDialogs
 
         Public Directory As String = ""
         Public ReadOnly FileFilter As New clsFileFilter
-        Private ReadOnly lstFiles As New ListBox With {.Dock = DockStyle.Fill}
+        Private ReadOnly lstFiles As New ListBox
 
         Public Sub New()
             MyBase.New("file", "OK", "Cancel")
+            lstFiles.Dock = DockStyle.Fill
             Controls.Add(lstFiles)
             lstFiles.BringToFront()
         End Sub
@@ -122,8 +130,8 @@ Namespace Pronto.StandardDialogs
         Public Overloads Sub Show()
             lstFiles.Items.Clear()
             ' The device's file names are not case-sensitive: "*.VCF" finds "a.vcf".
-            For Each strFile As String In IO.Directory.GetFiles(Directory).Where(Function(f) Path.GetFileName(f).ToUpper Like FileFilter.FileSearchPattern.ToUpper)
-                lstFiles.Items.Add(Path.GetFileName(strFile))
+            For Each strFile As String In IO.Directory.GetFiles(Directory)
+                If Path.GetFileName(strFile).ToUpper Like FileFilter.FileSearchPattern.ToUpper Then lstFiles.Items.Add(Path.GetFileName(strFile))
             Next
             If lstFiles.Items.Count > 0 Then lstFiles.SelectedIndex = 0
             MyBase.Show()

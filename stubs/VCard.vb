@@ -21,7 +21,14 @@ Namespace ProntoVCard
         End Property
 
         Public Function HasTypes(ByVal lstTypes As IEnumerable(Of String)) As Boolean
-            Return lstTypes.All(Function(t) Types.Contains(t, StringComparer.OrdinalIgnoreCase))
+            For Each strType As String In lstTypes
+                Dim boFound As Boolean = False
+                For Each strOwnType As String In Types
+                    If String.Equals(strType, strOwnType, StringComparison.OrdinalIgnoreCase) Then boFound = True
+                Next
+                If Not boFound Then Return False
+            Next
+            Return True
         End Function
     End Class
 
@@ -68,9 +75,10 @@ Namespace ProntoVCard
             Dim intColon As Integer = strLine.IndexOf(":"c)
             If intColon < 0 Then Return Nothing
             Dim aryHead() As String = strLine.Substring(0, intColon).Split(";"c)
-            Dim objProperty As New vCardProperty With {.Name = aryHead(0).Substring(aryHead(0).IndexOf("."c) + 1).ToUpper}
-            For Each strParameter As String In aryHead.Skip(1)
-                Dim aryParameter() As String = strParameter.Split("="c)
+            Dim objProperty As New vCardProperty
+            objProperty.Name = aryHead(0).Substring(aryHead(0).IndexOf("."c) + 1).ToUpper
+            For i As Integer = 1 To aryHead.Length - 1
+                Dim aryParameter() As String = aryHead(i).Split("="c)
                 If aryParameter.Length = 1 Then
                     objProperty.Types.Add(aryParameter(0))
                 ElseIf aryParameter(0).ToUpper = "TYPE" Then
@@ -115,7 +123,11 @@ Namespace ProntoVCard
                 For Each objProperty As vCardProperty In objCard.Properties
                     Dim strLine As String = objProperty.Name
                     If objProperty.Types.Count > 0 Then strLine &= ";TYPE=" & String.Join(",", objProperty.Types)
-                    strLine &= ":" & String.Join(";", objProperty.Values.Select(AddressOf Escape))
+                    Dim lstValues As New List(Of String)
+                    For Each strValue As String In objProperty.Values
+                        lstValues.Add(Escape(strValue))
+                    Next
+                    strLine &= ":" & String.Join(";", lstValues)
                     While strLine.Length > 75
                         sbText.Append(strLine.Substring(0, 75) & vbCrLf)
                         strLine = " " & strLine.Substring(75)
