@@ -37,6 +37,8 @@ Public Class DialogTests
         Assert.Equal("LastName Jones", objApp.txtDisplay.Text)
         SelectFieldName(objApp, "Surname", "SN", "Cancel")
         Assert.Equal("LastName Jones", objApp.txtDisplay.Text)
+        SelectFieldName(objApp, "LastName", Get_LocalisedFieldNameShort(33), "OK")
+        Assert.Empty(clsXMLContactUser.SettingContactUserGeneral.FieldNames)
         SelectFieldName(objApp, "", "SN", "OK")
         AnswerMsgBox(objApp, "OK")
         Assert.Equal("LastName", Get_LocalisedFieldNameLong(33))

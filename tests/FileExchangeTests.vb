@@ -52,11 +52,13 @@ Public Class FileExchangeTests
     <Fact>
     Public Sub WriteAndReadBinaryAndXMLFilesReplacingAndAdding()
         Dim objApp As clsAppContacts = AppWithContacts()
-        For Each intFileTyp As Integer In {0, 1}
+        For Each intFileTyp As Integer In {0, 1, 1}
             Click(objApp, objApp.MenuWriteContactDataInXMLFile)
             Dim objFile As frmWriteContactDataInXMLFile = OpenForm(Of frmWriteContactDataInXMLFile)()
             objFile.LB_FileTyp.SelectedIndex = intFileTyp
+            Dim boExists As Boolean = File.Exists(StorageCard("Pronto_Contacts.xml"))
             objFile.BT_OK.PerformClick()
+            If boExists Then AnswerMsgBox(objApp, "Yes")
             Pump(objApp)
             Assert.Contains("The file was written in", Report(objApp))
         Next
@@ -77,22 +79,32 @@ Public Class FileExchangeTests
         Assert.Equal({1, 2, 3, 4}, Contacts.Select(Function(c) c.ItemID))
         clsDataRecordsMainManager.Init_clsDataRecordsMainManager()
         Assert.Equal(4, Contacts.Count)
+        File.WriteAllText(StorageCard("Pronto_Contacts.xml"), "<clsContactsAll><broken")
+        Click(objApp, objApp.MenuReadContactDataInXMLFile)
+        OpenForm(Of frmWriteContactDataInXMLFile)().LB_FileTyp.SelectedIndex = 1
+        OpenForm(Of frmWriteContactDataInXMLFile)().BT_OK.PerformClick()
+        Pump(objApp)
+        Assert.Equal("0 contacts have been read.", Report(objApp))
+        Assert.Equal(4, Contacts.Count)
     End Sub
 
     <Fact>
     Public Sub CSVFileForASelectionAndFieldChoice()
         Dim objApp As clsAppContacts = AppWithContacts()
-        Click(objApp, objApp.MI_Export)
-        Dim objExport As frmExport = OpenForm(Of frmExport)()
-        objExport.LB_ExportTyp.SelectedIndex = 2
-        objExport.BT_OK.PerformClick()
-        Pump(objApp)
-        Dim objCSV As frmWriteContactDataInCSVFile = OpenForm(Of frmWriteContactDataInCSVFile)()
-        objCSV.LB_ContactSelection.SelectedIndex = 1
-        objCSV.LB_ContactDataFields.SelectedIndex = 1
-        objCSV.BT_OK.PerformClick()
-        Pump(objApp)
-        Assert.Contains("1 contacts were written.", Report(objApp))
+        For Each boExists As Boolean In {False, True}
+            Click(objApp, objApp.MI_Export)
+            Dim objExport As frmExport = OpenForm(Of frmExport)()
+            objExport.LB_ExportTyp.SelectedIndex = 2
+            objExport.BT_OK.PerformClick()
+            Pump(objApp)
+            Dim objCSV As frmWriteContactDataInCSVFile = OpenForm(Of frmWriteContactDataInCSVFile)()
+            objCSV.LB_ContactSelection.SelectedIndex = 1
+            objCSV.LB_ContactDataFields.SelectedIndex = 1
+            objCSV.BT_OK.PerformClick()
+            If boExists Then AnswerMsgBox(objApp, "Yes")
+            Pump(objApp)
+            Assert.Contains("1 contacts were written.", Report(objApp))
+        Next
         Assert.Equal({"FirstName,LastName,HomeTelephoneNumber,HomeAddressCity,HomeAddressStreet", "Bob,Jones,,Bern,"}, File.ReadAllLines(StorageCard("Pronto_Contacts.csv")))
     End Sub
 

@@ -38,7 +38,7 @@ Public Class RulesTests
 
     <Fact>
     Public Sub GetInkAndDecodeRtfRoundTrip()
-        Dim strText As String = "B" & ChrW(228) & "r " & ChrW(12288) & "x"
+        Dim strText As String = "B" & ChrW(228) & "r " & ChrW(12288) & "x {C:\y}"
         Dim aryInk() As Byte = GetInk(strText)
         Assert.Equal(0, aryInk(aryInk.Length - 1))
         Assert.Equal(strText, decode_rtf(get_str(aryInk)))

@@ -84,8 +84,7 @@ Public Class SettingsTests
         Click(objApp, objApp.MenuReadContactDataInXMLFile)
         OpenForm(Of frmWriteContactDataInXMLFile)().BT_OK.PerformClick()
         Pump(objApp)
-        AnswerMsgBox(objApp, "No")
-        AnswerMsgBox(objApp, "No")
+        OpenForm(Of frmMessageBox)().btnOK.PerformClick()
         objApp.Close()
         Return File.ReadAllText(Path.Combine(Pronto.Strings.Pathes.StorageCard, "Pronto_Contacts_Log.txt"))
     End Function

@@ -20,7 +20,7 @@ Partial Public Class clsAppContacts
 
     ''' <summary>
     ''' Builds the form's state in a fixed order. Any exception not caught by an inner Try ends the
-    ''' whole sequence silently, leaving later steps undone.
+    ''' whole sequence and is passed on, so the start fails rather than leave later steps undone.
     ''' </summary>
     Private Sub MyNew()
         Try
@@ -157,7 +157,7 @@ Partial Public Class clsAppContacts
             End Try
 
         Catch ex As Exception
-
+            Throw
         End Try
 
     End Sub

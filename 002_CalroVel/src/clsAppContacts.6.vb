@@ -306,6 +306,8 @@ Friend Module body
 
     Public Function GetInk(ByVal txt As String) As Byte()
 
+        ' Backslash and braces are RTF's own signs, so they go in as hex escapes, the backslash first.
+        txt = txt.Replace("\", "\'5c").Replace("{", "\'7b").Replace("}", "\'7d")
         txt = txt.Replace("" & ChrW(228), "\'e4")
         txt = txt.Replace("ö", "\'f6")
         txt = txt.Replace("ü", "\'fc")
@@ -458,7 +460,7 @@ Friend Module body
 
     ''' <summary>
     ''' Has an effect only at depth 1. Control words not listed, such as rtf1, and hex escapes other
-    ''' than the seven listed ones add nothing.
+    ''' than the ten listed ones add nothing.
     ''' </summary>
     Private Sub DoTag(ByVal Tag As String, ByVal level As Integer, ByRef str As String)
         If level = 1 Then 'Elementhirachie Tiefe ->{
@@ -494,6 +496,12 @@ Friend Module body
                         str &= "Ü"
                     Case "'df"
                         str &= "ß"
+                    Case "'5c"
+                        str &= "\"
+                    Case "'7b"
+                        str &= "{"
+                    Case "'7d"
+                        str &= "}"
                 End Select
             End If
 

@@ -122,15 +122,23 @@ Partial Public Class clsAppContacts
         End If
     End Sub
 
-    ''' <summary>Reads the file and asks whether its contacts replace the database's, else whether they are added.</summary>
+    ''' <summary>
+    ''' Reads the file and asks whether its contacts replace the database's, else whether they are
+    ''' added. A file that can't be read only reports that no contacts were read.
+    ''' </summary>
     Private Sub DoReadContactDataInXMLFile()
         Dim strFile As String = m_ReadOrWriteContactDataInXMLFile_FileNameAndPath
         Dim datStart As Date = Now
+        Dim boRead As Boolean
         m_objContactsRead = New clsDataRecordsMainManager.clsContactsAll
         If IsFileTyp(strFile, clsContactDefines.C_FILENAME_TYP_BIN) Then
-            clsDataRecordsStoreManager.DataRecords_Read_Bin(strFile, m_objContactsRead)
+            boRead = clsDataRecordsStoreManager.DataRecords_Read_Bin(strFile, m_objContactsRead)
         Else
-            clsDataRecordsStoreManager.DataRecords_Read_XML(strFile, m_objContactsRead)
+            boRead = clsDataRecordsStoreManager.DataRecords_Read_XML(strFile, m_objContactsRead)
+        End If
+        If Not boRead Then
+            ShowReport(Dollar(Strings.MsgBoxRead_CountContacts, 0))
+            Exit Sub
         End If
         ActivatedFromExtern = False
         MsgBox.Show(String.Join(" ", Dollar(Strings.MsgBoxFile_Read, strFile), Dollar(Strings.MsgBoxRead_CountContacts, m_objContactsRead.m_aryLiContactsAll.Count),

@@ -20,9 +20,12 @@ Public Class clsDataRecordsStoreManager
             objSerializer = New XmlSerializer(GetType(clsContactsAll), ta)
             objStreamReader = New StreamReader(Filename)
             ' The ByRef argument is assigned only when deserialization succeeds, so on failure the
-            ' caller keeps its previous object.
-            objclsContactsAll = CType(objSerializer.Deserialize(objStreamReader), clsContactsAll)
-            objStreamReader.Close()
+            ' caller keeps its previous object. The file is closed either way.
+            Try
+                objclsContactsAll = CType(objSerializer.Deserialize(objStreamReader), clsContactsAll)
+            Finally
+                objStreamReader.Close()
+            End Try
             Return (True)
         Catch exp As Exception
             clsContactSettings.objclsLog.WriteLog("DataRecords_Read_XML " & Filename & " " & exp.Message)
@@ -39,8 +42,11 @@ Public Class clsDataRecordsStoreManager
             ' An empty prefix-to-namespace mapping keeps the xsi and xsd namespace declarations
             ' off the root element.
             ns.Add("", "")
-            ser.Serialize(writer, objclsContactsAll, ns)
-            writer.Close()
+            Try
+                ser.Serialize(writer, objclsContactsAll, ns)
+            Finally
+                writer.Close()
+            End Try
             Return (True)
         Catch exp As Exception
             clsContactSettings.objclsLog.WriteLog("DataRecords_Write_XML " & Filename & " " & exp.Message)

@@ -365,7 +365,7 @@ Public Class frmEditContact
             End If
             LineNoteNumber = LineNoteNumber + 1
 
-            If LineNoteNumber = 50 Then Exit Do
+            If LineNoteNumber = 51 Then Exit Do
         Loop
 
     End Sub

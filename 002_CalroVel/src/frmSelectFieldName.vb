@@ -73,9 +73,10 @@ Public Class frmSelectFieldName
             If m_LongNameOrg = Me.TB_FieldNameLong.Text AndAlso _
                m_ShortNameOrg = TB_FieldNameShort.Text Then
                 RaiseEvent Done(Windows.Forms.DialogResult.Cancel, m_FieldNoOrg, Me.TB_FieldNameLong.Text, Me.TB_FieldNameShort.Text)
+            Else
+                RaiseEvent Done(Windows.Forms.DialogResult.OK, m_FieldNoOrg, Me.TB_FieldNameLong.Text, Me.TB_FieldNameShort.Text)
             End If
 
-            RaiseEvent Done(Windows.Forms.DialogResult.OK, m_FieldNoOrg, Me.TB_FieldNameLong.Text, Me.TB_FieldNameShort.Text)
             Me.Hide()
         End If
 

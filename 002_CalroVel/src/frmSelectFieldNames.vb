@@ -121,7 +121,7 @@ Public Class frmSelectFieldNames
                         Exit For
                     End If
                 Next
-                If intStartSelectionPos > 0 Then
+                If intStartSelectionPos >= 0 Then
                     ' SaveAndExit reads List.SelectedIndex, so it is set directly as well as
                     ' through the ListBox.
                     List.SelectedIndex = intStartSelectionPos

@@ -216,7 +216,7 @@ Partial Public Class frmSort
                         Exit For
                     End If
                 Next
-                If j > 0 Then
+                If j >= 0 Then
                     Me.List.SelectedIndex = j
                     Me.LB_SortByField.SelectedIndex = j
                 End If
