@@ -236,27 +236,27 @@ Partial Public Class clsAppContacts
     End Sub
 
     ' set the app closing flag for the subboxes so they should also close
-    Private Sub SetAppClosing(ByVal XXType As frmSelectType)
-        If XXType IsNot Nothing Then
-            XXType.Close()
+    Private Sub SetAppClosing(ByVal objForm As frmSelectType)
+        If objForm IsNot Nothing Then
+            objForm.Close()
         End If
     End Sub
 
     ''' <summary>
     ''' Only the edit dialog gets AppClosing set before Close; the other overloads just close.
     ''' </summary>
-    Private Sub SetAppClosing(ByVal XXType As frmEditContact)
+    Private Sub SetAppClosing(ByVal objForm As frmEditContact)
         'set the app closing flag for the subboxes so they should also close
-        If XXType IsNot Nothing Then
-            XXType.AppClosing = True
-            XXType.Close()
+        If objForm IsNot Nothing Then
+            objForm.AppClosing = True
+            objForm.Close()
         End If
     End Sub
 
-    Private Sub SetAppClosing(ByVal XXType As frmSelectFilter)
+    Private Sub SetAppClosing(ByVal objForm As frmSelectFilter)
         ' set the app closing flag for the subboxes so they should also close
-        If XXType IsNot Nothing Then
-            XXType.Close()
+        If objForm IsNot Nothing Then
+            objForm.Close()
         End If
     End Sub
 

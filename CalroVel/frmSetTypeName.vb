@@ -38,18 +38,17 @@ Partial Public Class frmSetTypeName
     End Sub
 
     ''' <summary>
-    ''' Results are DialogResult values: 1 is OK and 2 is Cancel. Cancel always passes an empty
-    ''' name.
+    ''' Cancel always passes an empty name.
     ''' </summary>
     Private Sub DoCommand(ByVal Cmd As String)
         Select Case Cmd
             Case "btnOK"
                 ' The event is raised before hiding, so handlers run while the form is still
                 ' shown.
-                RaiseEvent Done(1, txtName.Text)
+                RaiseEvent Done(DialogResult.OK, txtName.Text)
                 Me.Hide()
             Case "btnCancel"
-                RaiseEvent Done(2, "")
+                RaiseEvent Done(DialogResult.Cancel, "")
                 Me.Hide()
         End Select
     End Sub

@@ -279,12 +279,12 @@ Partial Public Class frmSort
             End If
         End If
 
-        RaiseEvent Done(1, strSortFieldSelected, intSortByDisplayMasterMask, boResort)
+        RaiseEvent Done(DialogResult.OK, strSortFieldSelected, intSortByDisplayMasterMask, boResort)
     End Sub
     Private Sub CancelDialog()
         ' Callers must check the result before using the other values, which are placeholders
         ' here.
-        RaiseEvent Done(2, "", 0, False)
+        RaiseEvent Done(DialogResult.Cancel, "", 0, False)
     End Sub
     Private Sub BT_OK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BT_OK.Click
         SaveAndExit()

@@ -27,7 +27,7 @@ public sealed class MySerializer : ProtoBuf.Meta.TypeModel
       if(itemId != null)
       {
         // The field header carries the slot number and the wire type, and it must come before the
-        // value. Slot 1 here must match the branch for num 1 in Read.
+        // value. Slot 1 here must match the branch for slot 1 in Read.
         ProtoBuf.ProtoWriter.WriteFieldHeader(1, ProtoBuf.WireType.String, writer);
         ProtoBuf.ProtoWriter.WriteString(itemId, writer);
       }
@@ -328,110 +328,110 @@ public sealed class MySerializer : ProtoBuf.Meta.TypeModel
     /// </summary>
     private static CalroVel.clsDataRecordContact Read(CalroVel.clsDataRecordContact contact, ProtoBuf.ProtoReader reader)
     {
-      int num;
+      int slot;
       string text;
       // The loop condition also fails when the returned number is negative, so no branch ever runs
       // for a number of 0 or below.
-      while((num = reader.ReadFieldHeader()) > 0)
+      while((slot = reader.ReadFieldHeader()) > 0)
       {
         // This chain of checks maps slot numbers to properties. Each else branch, from the
         // innermost outward, handles slots 48 down to 1. These numbers must stay the same as the
         // slot numbers used in Write.
-        if(num != 1)
+        if(slot != 1)
         {
-          if(num != 2)
+          if(slot != 2)
           {
-            if(num != 3)
+            if(slot != 3)
             {
-              if(num != 4)
+              if(slot != 4)
               {
-                if(num != 5)
+                if(slot != 5)
                 {
-                  if(num != 6)
+                  if(slot != 6)
                   {
-                    if(num != 7)
+                    if(slot != 7)
                     {
-                      if(num != 8)
+                      if(slot != 8)
                       {
-                        if(num != 9)
+                        if(slot != 9)
                         {
-                          if(num != 10)
+                          if(slot != 10)
                           {
-                            if(num != 11)
+                            if(slot != 11)
                             {
-                              if(num != 12)
+                              if(slot != 12)
                               {
-                                if(num != 13)
+                                if(slot != 13)
                                 {
-                                  if(num != 14)
+                                  if(slot != 14)
                                   {
-                                    if(num != 15)
+                                    if(slot != 15)
                                     {
-                                      if(num != 16)
+                                      if(slot != 16)
                                       {
-                                        if(num != 17)
+                                        if(slot != 17)
                                         {
-                                          if(num != 18)
+                                          if(slot != 18)
                                           {
-                                            if(num != 19)
+                                            if(slot != 19)
                                             {
-                                              if(num != 20)
+                                              if(slot != 20)
                                               {
-                                                if(num != 21)
+                                                if(slot != 21)
                                                 {
-                                                  if(num != 22)
+                                                  if(slot != 22)
                                                   {
-                                                    if(num != 23)
+                                                    if(slot != 23)
                                                     {
-                                                      if(num != 24)
+                                                      if(slot != 24)
                                                       {
-                                                        if(num != 25)
+                                                        if(slot != 25)
                                                         {
-                                                          if(num != 26)
+                                                          if(slot != 26)
                                                           {
-                                                            if(num != 27)
+                                                            if(slot != 27)
                                                             {
-                                                              if(num != 28)
+                                                              if(slot != 28)
                                                               {
-                                                                if(num != 29)
+                                                                if(slot != 29)
                                                                 {
-                                                                  if(num != 30)
+                                                                  if(slot != 30)
                                                                   {
-                                                                    if(num != 31)
+                                                                    if(slot != 31)
                                                                     {
-                                                                      if(num != 32)
+                                                                      if(slot != 32)
                                                                       {
-                                                                        if(num != 33)
+                                                                        if(slot != 33)
                                                                         {
-                                                                          if(num != 34)
+                                                                          if(slot != 34)
                                                                           {
-                                                                            if(num != 35)
+                                                                            if(slot != 35)
                                                                             {
-                                                                              if(num != 36)
+                                                                              if(slot != 36)
                                                                               {
-                                                                                if(num != 37)
+                                                                                if(slot != 37)
                                                                                 {
-                                                                                  if(num != 38)
+                                                                                  if(slot != 38)
                                                                                   {
-                                                                                    if(num != 39)
+                                                                                    if(slot != 39)
                                                                                     {
-                                                                                      if(num != 40)
+                                                                                      if(slot != 40)
                                                                                       {
-                                                                                        if(num != 41)
+                                                                                        if(slot != 41)
                                                                                         {
-                                                                                          if(num != 42)
+                                                                                          if(slot != 42)
                                                                                           {
-                                                                                            if(num != 43)
+                                                                                            if(slot != 43)
                                                                                             {
-                                                                                              if(num != 44)
+                                                                                              if(slot != 44)
                                                                                               {
-                                                                                                if(num != 45)
+                                                                                                if(slot != 45)
                                                                                                 {
-                                                                                                  if(num != 46)
+                                                                                                  if(slot != 46)
                                                                                                   {
-                                                                                                    if(num != 47)
+                                                                                                    if(slot != 47)
                                                                                                     {
-                                                                                                      if(num != 48)
+                                                                                                      if(slot != 48)
                                                                                                       {
                                                                                                         // The slot number is not one of 1 to 48. The contact
                                                                                                         // is still created first, so a message that holds

@@ -1,4 +1,4 @@
-''' <summary>The rules of the first commit's own helpers that the jobs rest on.</summary>
+''' <summary>The rules of the program's own helpers that its jobs rest on.</summary>
 Public Class RulesTests
 
     <Fact>
